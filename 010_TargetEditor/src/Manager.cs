@@ -1,0 +1,90 @@
+using System;
+using System.Xml;
+using System.Xml.Serialization;
+using System.Collections;
+using System.Windows.Forms;
+
+namespace TargetEditor
+{
+    /// <summary>
+    /// XmlSerializer needs a public parameterless constructor; each controller is written as an
+    /// "item" element.
+    /// </summary>
+    [System.Xml.Serialization.XmlRootAttribute("Config")]
+    public class Config
+    {
+        // ------- Private Members
+        private ArrayList listControllers;              // Contains the Controller items
+
+        // ------- Public Attributes
+        [System.Xml.Serialization.XmlAttribute("Description")]
+        public string Description;
+
+        [System.Xml.Serialization.XmlAttribute("ConfigRoot")]
+        public string ConfigRoot;
+
+        public Config()
+        {
+            // The list must exist before XML loading assigns Controllers.
+            listControllers = new System.Collections.ArrayList();
+        }
+
+        [System.Xml.Serialization.XmlElement("item")]
+        public Controller[] Controllers
+        {
+            get
+            {
+                // The getter builds a fresh array on every read, so changing the returned array
+                // leaves the list as it was; use AddItem to add controllers.
+                Controller[] simulations = new Controller[listControllers.Count];
+                listControllers.CopyTo(simulations);
+                return simulations;
+            }
+            set
+            {
+                // Null leaves the list unchanged. Any other array replaces the list, and an empty
+                // one clears it.
+                if (value == null) return;
+                Controller[] simulations = (Controller[])value;
+                listControllers.Clear();
+                foreach (Controller simulation in simulations) listControllers.Add(simulation);
+            }
+        }
+        public int AddItem(Controller item)
+        {
+            // Returns the new item's index in the list.
+            return listControllers.Add(item);
+        }
+        public void PrimeList(ListView pView)
+        {
+            // Clears the view first so that repeated calls don't duplicate entries.
+            pView.Items.Clear();
+            foreach (Controller profile in listControllers)
+                pView.Items.Add(profile.Ident);
+        }
+    }
+
+    public class Controller
+    {
+        [XmlAttribute("Type")]
+        public string Type;
+
+        [XmlAttribute("Ident")]
+        public string Ident;
+
+        // ctor
+        public Controller()
+        {
+        }
+
+        public Controller(string sType, string sIdent)
+        {
+            Type = sType;
+            Ident = sIdent;
+        }
+        
+
+    }
+
+
+}
