@@ -223,10 +223,29 @@ Public Class OPCSupport
 
 
     ''' <summary>
-    ''' Does nothing, so templates cannot be saved through this class.
+    ''' Writes every field that GetTemplate reads to the template row with this ID.
     ''' </summary>
     Public Sub SaveTemplate(ByVal ID As Int32, ByVal Template As EMTemplates)
-
+        Dim cmd As New System.Data.OleDb.OleDbCommand("UPDATE Templates SET Name = ?, Description = ?, Filter1 = ?, Filter2 = ?, Filter3 = ?, " + _
+                                                     "[Level] = ?, StartID = ?, EndID = ?, Path = ?, Selection = ?, RunOptions = ?, " + _
+                                                     "FilterOptions = ?, SiteCode = ?, TestDuration = ? WHERE ID = ?", cnSQL)
+        cmd.Parameters.AddWithValue("@Name", Template.Name)
+        cmd.Parameters.AddWithValue("@Description", Template.Description)
+        cmd.Parameters.AddWithValue("@Filter1", Template.Filter1)
+        cmd.Parameters.AddWithValue("@Filter2", Template.Filter2)
+        cmd.Parameters.AddWithValue("@Filter3", Template.Filter3)
+        cmd.Parameters.AddWithValue("@Level", Template.Level)
+        cmd.Parameters.AddWithValue("@StartID", Template.StartID)
+        cmd.Parameters.AddWithValue("@EndID", Template.EndID)
+        cmd.Parameters.AddWithValue("@Path", Template.Path)
+        cmd.Parameters.AddWithValue("@Selection", Template.Section)
+        cmd.Parameters.AddWithValue("@RunOptions", Template.RunOptions)
+        cmd.Parameters.AddWithValue("@FilterOptions", Template.FilterOptions)
+        cmd.Parameters.AddWithValue("@SiteCode", Template.SiteCode)
+        cmd.Parameters.AddWithValue("@TestDuration", Template.TestDuration)
+        cmd.Parameters.AddWithValue("@ID", ID)
+        cmd.ExecuteNonQuery()
+        cmd.Dispose()
     End Sub
 
     ''' <summary>
@@ -314,7 +333,7 @@ Public Class OPCSupport
         Dim LF As EMTests = Nothing
 
         strSQL = "SELECT Tests.*, Templates.RunOptions FROM Tests, Templates " + _
-                    "WHERE Templates.ID= Tests.TemplateID AND ID = " + ID.ToString
+                    "WHERE Templates.ID= Tests.TemplateID AND Tests.ID = " + ID.ToString
 
         Try
             dr = RetrieveList(strSQL)
@@ -325,7 +344,7 @@ Public Class OPCSupport
                 LF.TestDate = dr.GetDateTime(2)
                 If Not dr.IsDBNull(3) Then LF.Name = dr.GetString(3)
                 If Not dr.IsDBNull(4) Then LF.Notes = dr.GetString(4)
-                LF.RunOptions = dr.GetInt32(5)
+                LF.RunOptions = dr.GetInt16(5)
             End If
             dr.Close()
         Catch ex As Exception

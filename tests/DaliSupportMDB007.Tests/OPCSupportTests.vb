@@ -1,0 +1,21 @@
+Imports DaliSupportMDB
+Imports Xunit
+
+' 007's version of OPCSupport on a StatusReports.mdb made from 005's schema.
+Public Class OPCSupportTests
+
+    <Fact>
+    Public Sub TestReadByIDCarriesItsTemplatesRunOptions()
+        Dim DB As New OPCSupport()
+        DB.Open(Sqlite3.Make("StatusReports.sql"))
+        DB.ExecuteSql("INSERT INTO Templates (ID, Name, RunOptions) VALUES (1, 'Weekly', 1)")
+        DB.ExecuteSql("INSERT INTO Tests (ID, TemplateID, Name) VALUES (1, 1, 'Weekly_1')")
+        DB.ExecuteSql("INSERT INTO Tests (ID, TemplateID, Name) VALUES (2, 1, 'Monthly_2')")
+
+        Dim test As EMTests = DB.GetTest(2)
+
+        Assert.Equal("2|1|Monthly_2|1", String.Join("|", New Object() {test.ID, test.TemplateID, test.Name, test.RunOptions}))
+        Assert.Null(DB.GetTest(3))
+        DB.Close()
+    End Sub
+End Class
