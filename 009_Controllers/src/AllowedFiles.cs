@@ -4,6 +4,7 @@ using System.Collections.Generic;
 using System.Windows.Forms;
 using System.Xml;
 using System.Xml.Serialization;
+using TargetEditor;
 
 namespace Controllers
 {

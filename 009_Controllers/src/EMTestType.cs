@@ -1,6 +1,3 @@
-using SupportDB.Tables;
-using SupportDB;
-
 namespace Controllers
 {
     /// <summary>

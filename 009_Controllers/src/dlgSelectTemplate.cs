@@ -4,9 +4,6 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 using DaliSupportMDB;
-using DaliSupportDB;
-using DaliSupportDBReporter;
-using DaliUtilsReporter;
 
 namespace Controllers
 {

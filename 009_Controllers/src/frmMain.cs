@@ -146,6 +146,8 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 AppDomain.CurrentDomain.SetData("DataDirectory", Application.StartupPath);
             }
+            // Adds the test type columns that new tests are recorded with, as a change of folder does.
+            AlterRecords();
 
             // All 129 entries are created up front, and the scans read them without null checks.
             for (int i = 0; i < 129; i++)
@@ -279,7 +281,7 @@ public partial class frmMain : System.Windows.Forms.Form
         private void PrimeFolder(ListView listview,string sSelection)
         {
 
-            lvwDevices.Items.Clear();
+            listview.Items.Clear();
             m_Loops = 0;
 
             // FilterOptions 0 scans up to three name patterns. Options 1 and 2 scan every .mdb,
@@ -653,13 +655,13 @@ public partial class frmMain : System.Windows.Forms.Form
                 if (nAddr < 65)
                 {
                     nStoreAddr = (byte)(nAddr - 1);
-                    cLoop = m_DaliHome.GetLoop((byte)m_Controller.ControllerID, 0);
+                    cLoop = m_DaliHome.GetLoop(m_Controller.ControllerID, 0);
                     lviewItem.SubItems.Add(cLoop.m_Description);
                 }
                 else
                 {
                     nStoreAddr = (byte)(nAddr - 65);
-                    cLoop = m_DaliHome.GetLoop((byte)m_Controller.ControllerID, 1);
+                    cLoop = m_DaliHome.GetLoop(m_Controller.ControllerID, 1);
                     lviewItem.SubItems.Add(cLoop.m_Description);
                 }
                 string sLocationSmart = String.Empty;
@@ -948,7 +950,7 @@ public partial class frmMain : System.Windows.Forms.Form
             string sValue;
             Status = Status.ToLower();
             // Case-insensitive. An empty status counts as an error.
-            if (Status.Length == 0 || Status.IndexOf("error") > 0 || Status.IndexOf("failure") > 0)
+            if (Status.Length == 0 || Status.IndexOf("error") >= 0 || Status.IndexOf("failure") >= 0)
             {
                 sValue = "Error";
                 if (!m_OfflineScan)
@@ -2983,7 +2985,7 @@ public partial class frmMain : System.Windows.Forms.Form
         {
             try
             {
-                if ((DateTime.Now - m_ChallangeTime).Minutes > m_ChallangeDiff)
+                if ((DateTime.Now - m_ChallangeTime).TotalMinutes > m_ChallangeDiff)
                 {
                     // The timer is off during the dongle call, so no tick fires while it runs.
                     tmrWatchDog.Enabled = false;
@@ -3152,13 +3154,12 @@ public partial class frmMain : System.Windows.Forms.Form
             DaliSupportMDB.OPCSupport DB = new DaliSupportMDB.OPCSupport();
             try
             {
-                // m_Template is cleared whether or not the user confirms.
-                m_Template = null;
                 if (emTemplate != null)
                 {
                     if (MessageBox.Show("Do you really want to delete template ID " 
                                         + emTemplate.ID.ToString(), "Delete", MessageBoxButtons.YesNo) == DialogResult.Yes)
                     {
+                        m_Template = null;
                         string strData = "DELETE * FROM Templates WHERE ID = " + emTemplate.ID.ToString();
                         DB.Open(m_StoreDB);
                         DB.ExecuteSql(strData);
