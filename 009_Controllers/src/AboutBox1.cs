@@ -1,25 +1,22 @@
 using System.ComponentModel;
 using System.Drawing;
-using System.Reflection;
 using System.Windows.Forms;
 
 namespace Controllers
 {
     /// <summary>
-    /// The program's name, version and purpose.
+    /// The program's name and purpose.
     /// </summary>
     public class AboutBox1 : Form
     {
         private IContainer components;
         private Label lblProduct;
-        private Label lblVersion;
         private Label lblDescription;
         private Button cmdOK;
 
         public AboutBox1()
         {
             InitializeComponent();
-            lblVersion.Text = "Version " + Assembly.GetExecutingAssembly().GetName().Version.ToString();
         }
 
         protected override void Dispose(bool disposing)
@@ -34,7 +31,6 @@ namespace Controllers
         private void InitializeComponent()
         {
             lblProduct = new Label();
-            lblVersion = new Label();
             lblDescription = new Label();
             cmdOK = new Button();
             SuspendLayout();
@@ -47,15 +43,9 @@ namespace Controllers
             lblProduct.Name = "lblProduct";
             lblProduct.Text = "DCBMReporter: DALI Status report";
             // 
-            // lblVersion
-            // 
-            lblVersion.AutoSize = true;
-            lblVersion.Location = new Point(12, 36);
-            lblVersion.Name = "lblVersion";
-            // 
             // lblDescription
             // 
-            lblDescription.Location = new Point(12, 60);
+            lblDescription.Location = new Point(12, 40);
             lblDescription.Name = "lblDescription";
             lblDescription.Size = new Size(330, 45);
             lblDescription.Text = "Templates, status polling, function and duration tests, and reports for the " +
@@ -64,7 +54,7 @@ namespace Controllers
             // cmdOK
             // 
             cmdOK.DialogResult = DialogResult.OK;
-            cmdOK.Location = new Point(267, 110);
+            cmdOK.Location = new Point(267, 90);
             cmdOK.Name = "cmdOK";
             cmdOK.Size = new Size(75, 23);
             cmdOK.TabIndex = 0;
@@ -77,9 +67,8 @@ namespace Controllers
             CancelButton = cmdOK;
             AutoScaleDimensions = new SizeF(6F, 13F);
             AutoScaleMode = AutoScaleMode.Font;
-            ClientSize = new Size(354, 143);
+            ClientSize = new Size(354, 123);
             Controls.Add(lblProduct);
-            Controls.Add(lblVersion);
             Controls.Add(lblDescription);
             Controls.Add(cmdOK);
             FormBorderStyle = FormBorderStyle.FixedDialog;

@@ -23,7 +23,7 @@ namespace PrintableListView
         }
 
         /// <summary>
-        /// Asks for the printer, then prints every row.
+        /// Asks for the printer, then prints every row. A machine with no printer is told so.
         /// </summary>
         public void Print()
         {
@@ -35,9 +35,16 @@ namespace PrintableListView
                 doc.PrintPage += PrintPage;
                 dlg.Document = doc;
                 dlg.UseEXDialog = true;
-                if (dlg.ShowDialog(this) == DialogResult.OK)
+                try
                 {
-                    doc.Print();
+                    if (dlg.ShowDialog(this) == DialogResult.OK)
+                    {
+                        doc.Print();
+                    }
+                }
+                catch (InvalidPrinterException er)
+                {
+                    MessageBox.Show(er.Message, "Print");
                 }
             }
         }
