@@ -54,7 +54,7 @@ namespace BMDALI_Manager
 
         private int m_ListenTimeOut = 8000;
 
-        private static IPAddress GroupAddress = IPAddress.Parse("255.255.255.255");
+        private static IPAddress GroupAddress = IPAddress.Parse(new BMDALI_Manager.Properties.Settings().BroadcastAddress);
         private static int GroupPort = 1235;
 
         int m_ChallangeDiff;
