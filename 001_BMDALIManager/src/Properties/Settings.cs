@@ -1,8 +1,8 @@
 namespace BMDALI_Manager.Properties
 {
     /// <summary>
-    /// The program's settings; their defaults stand in App.config. The user-scoped ones are saved
-    /// per user by Save().
+    /// The program's settings. The user-scoped ones are saved per user by Save(); BroadcastAddress
+    /// is set in the program's .exe.config (App.config).
     /// </summary>
     internal sealed class Settings : System.Configuration.ApplicationSettingsBase
     {
