@@ -166,9 +166,9 @@ namespace Settings
             this.cmdEdit.Text = "Edit";
             this.cmdEdit.UseVisualStyleBackColor = true;
             this.cmdEdit.Click += new EventHandler(this.cmdEdit_Click);
-            this.dlgOpen.DefaultExt = "\"*.xml\"";
+            this.dlgOpen.DefaultExt = "xml";
             this.dlgOpen.FileName = "Display*.xml";
-            this.dlgOpen.Filter = "\"Settings files|Display*.xml\"";
+            this.dlgOpen.Filter = "Settings files|Display*.xml";
             this.AutoScaleDimensions = new System.Drawing.SizeF(6f, 13f);
             this.AutoScaleMode = AutoScaleMode.Font;
 			this.BackgroundImage = Properties.Resources.ubiq230;
