@@ -56,9 +56,10 @@ namespace DALIDocViewer
         string AppPath = Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase);
         public Thread m_PollThread = null;
 	    /// <summary>
-	    /// The limited broadcast address. Commands go to GroupPort and trace lines to TracePort.
+	    /// The broadcast address setting (by default the limited broadcast address). Commands go
+	    /// to GroupPort and trace lines to TracePort.
 	    /// </summary>
-	    static IPAddress GroupAddress = IPAddress.Parse("255.255.255.255");
+	    static IPAddress GroupAddress = IPAddress.Parse(Properties.Settings.Default.BroadcastAddress);
 	    static int GroupPort = 1235;
         static int TracePort = 1234;
 		private int m_ButtonStatus;
@@ -888,7 +889,8 @@ namespace DALIDocViewer
             {
                 Point PtAdj = new Point();
                 PtAdj.X = e.X;
-                PtAdj.Y = e.Y + m_Offset;
+                // StillInsideButtons adds m_Offset itself.
+                PtAdj.Y = e.Y;
                 // Movement matters only while a repeat is running.
                 if (tmrLongDown.Enabled)
                 {
