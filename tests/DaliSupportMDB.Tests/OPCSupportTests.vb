@@ -91,20 +91,6 @@ Public Class OPCSupportTests
     End Sub
 
     <Fact>
-    Public Sub TestReadByIDCarriesItsTemplatesRunOptions()
-        Dim DB As OPCSupport = Open("StatusReports.sql")
-        AddTemplate(DB, 1, "Weekly", 1)
-        DB.ExecuteSql("INSERT INTO Tests (ID, TemplateID, Name) VALUES (1, 1, 'Weekly_1')")
-        DB.ExecuteSql("INSERT INTO Tests (ID, TemplateID, Name) VALUES (2, 1, 'Monthly_2')")
-
-        Dim test As EMTests = DB.GetTest(2)
-
-        Assert.Equal("2|1|Monthly_2|1", String.Join("|", New Object() {test.ID, test.TemplateID, test.Name, test.RunOptions}))
-        Assert.Null(DB.GetTest(3))
-        DB.Close()
-    End Sub
-
-    <Fact>
     Public Sub ResultsOfATestAreListedInTheOrderSaved()
         Dim DB As OPCSupport = Open("StatusReports.sql")
         ' 009's SaveSheet insert.

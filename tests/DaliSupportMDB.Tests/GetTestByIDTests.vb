@@ -1,8 +1,8 @@
 Imports DaliSupportMDB
 Imports Xunit
 
-' 007's version of OPCSupport on a StatusReports.mdb made from 005's schema.
-Public Class OPCSupportTests
+' GetTest(ID) on a StatusReports.mdb, in 005's OPCSupport and, linked into its tests, in 007's.
+Public Class GetTestByIDTests
 
     <Fact>
     Public Sub TestReadByIDCarriesItsTemplatesRunOptions()
