@@ -1,11 +1,80 @@
-// State of the DALI controller stand-in (see Program.cs): the controllers and their loops.
+// State of the DALI controller stand-in (see Program.cs): the controllers, their loops and the
+// emergency ballasts on them.
 using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Net;
+using Mono.Data.Sqlite;
 
 namespace DaliController
 {
+    /// <summary>
+    /// One ballast on a loop: device type 1 is a self-contained emergency ballast, whose function
+    /// and duration tests run for a few seconds here. A failing one has lost its emergency lamp:
+    /// its lamp failure shows in its status, and each test it runs fails.
+    /// </summary>
+    class Ballast
+    {
+        public const int FunctionSeconds = 2, DurationSeconds = 4;
+        // Emergency mode (QUERY EMERGENCY MODE, 0xFA).
+        public const byte NormalMode = 0x02, FunctionRunning = 0x10, DurationRunning = 0x20;
+        // Emergency status (0xFD).
+        public const byte FunctionDone = 0x02, DurationDone = 0x04, BatteryCharged = 0x08;
+        // Failure status (0xFC).
+        public const byte LampFailure = 0x08, FunctionFailed = 0x40, DurationFailed = 0x80;
+        /// <summary>Minutes the battery lasts, as the duration test measures it.</summary>
+        public const int RatedMinutes = 180;
+
+        public byte DeviceType = 1;
+        public bool Failing;
+        public byte EmergencyStatus = BatteryCharged;
+        public byte FailureStatus;
+        /// <summary>The last duration test's result in steps of 2 minutes (0xF3).</summary>
+        public byte DurationResult;
+        /// <summary>The running test, FunctionRunning or DurationRunning, or 0.</summary>
+        private byte m_Test;
+        private DateTime m_TestEnd;
+
+        public byte EmergencyMode
+        {
+            get { return m_Test != 0 ? m_Test : NormalMode; }
+        }
+
+        /// <summary>QUERY STATUS: lamp failure, and the lamp on while a test runs it.</summary>
+        public byte Status
+        {
+            get { return (byte)(Failing ? 0x02 : (m_Test != 0 ? 0x04 : 0)); }
+        }
+
+        public void StartTest(byte test)
+        {
+            m_Test = test;
+            m_TestEnd = DateTime.Now.AddSeconds(test == FunctionRunning ? FunctionSeconds : DurationSeconds);
+        }
+
+        public void StopTest()
+        {
+            m_Test = 0;
+        }
+
+        /// <summary>Completes a running test whose time is up, setting its done and failure flags.</summary>
+        public void Update()
+        {
+            if (m_Test == 0 || DateTime.Now < m_TestEnd)
+            {
+                return;
+            }
+            byte failed = m_Test == FunctionRunning ? FunctionFailed : DurationFailed;
+            EmergencyStatus |= m_Test == FunctionRunning ? FunctionDone : DurationDone;
+            FailureStatus = (byte)(Failing ? FailureStatus | failed | LampFailure : FailureStatus & ~(failed | LampFailure));
+            if (m_Test == DurationRunning)
+            {
+                DurationResult = (byte)(Failing ? 0 : RatedMinutes / 2);
+            }
+            m_Test = 0;
+        }
+    }
+
     /// <summary>
     /// One DALI loop of a controller.
     /// </summary>
@@ -16,6 +85,10 @@ namespace DaliController
         public int Faults;
         /// <summary>Lamps switched on by a loop test.</summary>
         public bool On;
+        /// <summary>The ballasts by short address, null where there is none.</summary>
+        public readonly Ballast[] Ballasts = new Ballast[64];
+        /// <summary>The device type enabled by ENABLE DEVICE TYPE for the next command, or -1.</summary>
+        public int EnabledType = -1;
     }
 
     /// <summary>
@@ -85,6 +158,47 @@ namespace DaliController
                 site.Controllers.Add(c);
             }
             return site;
+        }
+
+        /// <summary>
+        /// Adds the controller of a network database (see 009_Controllers/src/Network.sql): its
+        /// Project row, and a ballast for each point, "PA<address>" on loop A and any other
+        /// prefix on loop B, of its device's type. The points whose codes are in failing fail.
+        /// </summary>
+        public void LoadNetwork(string path, ICollection<string> failing)
+        {
+            using (SqliteConnection db = new SqliteConnection("Data Source=" + path + ";FailIfMissing=True"))
+            {
+                db.Open();
+                Controller c = new Controller();
+                using (SqliteCommand cmd = new SqliteCommand("SELECT AltSiteID, IPAddress, LoopA, LoopB, Level, Address, SiteID FROM Project", db))
+                using (SqliteDataReader r = cmd.ExecuteReader())
+                {
+                    r.Read();
+                    c.PanelID = Convert.ToInt32(r[0]);
+                    string[] ip = Convert.ToString(r[1]).Split(':');
+                    c.IP = IPAddress.Parse(ip[0]);
+                    c.Port = ip.Length > 1 ? int.Parse(ip[1]) : c.Port;
+                    c.Loops[0].Head = Convert.ToString(r[2]);
+                    c.Loops[1].Head = Convert.ToString(r[3]);
+                    c.Level = Convert.ToInt32(r[4]) - 20;
+                    c.Description = Convert.ToString(r[5]);
+                    c.SiteCode = Convert.ToString(r[6]);
+                }
+                using (SqliteCommand cmd = new SqliteCommand("SELECT Points.Code, Devices.DeviceType FROM Points LEFT JOIN Devices ON Devices.ID = Points.DeviceID", db))
+                using (SqliteDataReader r = cmd.ExecuteReader())
+                {
+                    while (r.Read())
+                    {
+                        string code = r.GetString(0);
+                        Ballast b = new Ballast();
+                        b.DeviceType = r.IsDBNull(1) ? (byte)0 : Convert.ToByte(r[1]);
+                        b.Failing = failing.Contains(code);
+                        c.Loops[code.StartsWith("PA") ? 0 : 1].Ballasts[int.Parse(code.Substring(2))] = b;
+                    }
+                }
+                Controllers.Add(c);
+            }
         }
     }
 }

@@ -13,7 +13,7 @@ namespace Controllers.Tests
     /// frmMain's jobs in a folder of its own, with a store, one network database (the sample of
     /// six ballasts) and a Config.xml naming it, as the README makes them.
     /// </summary>
-    public class ControllersTests : IDisposable
+    public partial class ControllersTests : IDisposable
     {
         private readonly string m_Folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"));
         private readonly string m_Start = Directory.GetCurrentDirectory();

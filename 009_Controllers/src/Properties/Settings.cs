@@ -3,8 +3,9 @@ using System.Configuration;
 namespace Controllers.Properties
 {
     /// <summary>
-    /// The user's settings. The defaults stand here and in app.config; Save writes the user's own
-    /// copy. Folders are relative to the folder the program starts in.
+    /// The user's settings. The defaults stand here (not in app.config, which would keep Mono's
+    /// Save from writing them); Save writes the user's own copy. Folders are relative to the
+    /// folder the program starts in.
     /// </summary>
     internal sealed class Settings : ApplicationSettingsBase
     {
