@@ -2543,7 +2543,10 @@ namespace BMDALI_Manager
 				b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(12,3));
 				sURL = sURL + "." + b.ToString("0");
 
-				System.Diagnostics.Process.Start(sURL);
+				if (Environment.OSVersion.Platform == PlatformID.Unix)
+					System.Diagnostics.Process.Start("xdg-open", "\"" + sURL + "\"");
+				else
+					System.Diagnostics.Process.Start(sURL);
 			}
 			catch {}
 		}
@@ -2570,7 +2573,10 @@ namespace BMDALI_Manager
                 // The URL has a space before the folder path, and it is passed to the shell
                 // unchanged.
                 sURL = sURL + " /Flash%20Storage/";
-                System.Diagnostics.Process.Start(sURL);
+                if (Environment.OSVersion.Platform == PlatformID.Unix)
+                    System.Diagnostics.Process.Start("xdg-open", "\"" + sURL + "\"");
+                else
+                    System.Diagnostics.Process.Start(sURL);
             }
             catch { }
 		}

@@ -446,9 +446,8 @@ namespace DALIDocViewer
                 Bitmap outputImage = new Bitmap(newSize.Width, newSize.Height);
                 using (Graphics g = Graphics.FromImage(outputImage))
                 {
-                    // DrawImage at (0,0) draws at the input's own size. The output therefore holds
-                    // the top-left part of the input, clipped to newSize.
-                    g.DrawImage(input,0,0);
+                    // The whole input is drawn scaled to newSize.
+                    g.DrawImage(input,0,0,newSize.Width,newSize.Height);
                 }
                 return outputImage;
             }

@@ -282,7 +282,26 @@ Public Class OPCSupport
     End Function
 
     Public Sub SaveTemplate(ByVal ID As Integer, ByVal Template As EMTemplates)
-
+        Dim command As New OleDbCommand("UPDATE Templates SET Name = ?, Description = ?, Filter1 = ?, Filter2 = ?, Filter3 = ?, " & _
+                                        "[Level] = ?, StartID = ?, EndID = ?, Path = ?, Selection = ?, RunOptions = ?, " & _
+                                        "FilterOptions = ?, SiteCode = ?, TestDuration = ? WHERE ID = ?", cnSQL)
+        command.Parameters.AddWithValue("@Name", Template.Name)
+        command.Parameters.AddWithValue("@Description", Template.Description)
+        command.Parameters.AddWithValue("@Filter1", Template.Filter1)
+        command.Parameters.AddWithValue("@Filter2", Template.Filter2)
+        command.Parameters.AddWithValue("@Filter3", Template.Filter3)
+        command.Parameters.AddWithValue("@Level", Template.Level)
+        command.Parameters.AddWithValue("@StartID", Template.StartID)
+        command.Parameters.AddWithValue("@EndID", Template.EndID)
+        command.Parameters.AddWithValue("@Path", Template.Path)
+        command.Parameters.AddWithValue("@Selection", Template.Section)
+        command.Parameters.AddWithValue("@RunOptions", Template.RunOptions)
+        command.Parameters.AddWithValue("@FilterOptions", Template.FilterOptions)
+        command.Parameters.AddWithValue("@SiteCode", Template.SiteCode)
+        command.Parameters.AddWithValue("@TestDuration", Template.TestDuration)
+        command.Parameters.AddWithValue("@ID", ID)
+        command.ExecuteNonQuery()
+        command.Dispose()
     End Sub
 
     Public Function GetTemplate(ByVal ID As Integer) As EMTemplates

@@ -1,4 +1,6 @@
+using System;
 using System.Drawing;
+using System.IO;
 using System.Windows.Forms;
 using BMDALI_Manager;
 using Xunit;
@@ -81,6 +83,37 @@ namespace BMDALIManager.Tests
                 Assert.Equal("OFF", app.Row("3").SubItems[14].Text);
                 Assert.Equal("Run", app.Row("1").SubItems[2].Text);
                 Assert.Equal("Stop", app.Row("3").SubItems[2].Text);
+            }
+        }
+
+        [Fact]
+        public void StatusButtonOpensTheSelectedControllersWebPage()
+        {
+            // A stand-in for xdg-open, first on the PATH, logs its arguments.
+            string bin = Path.Combine(Path.GetTempPath(), "bmdali-xdg-" + Guid.NewGuid().ToString("N"));
+            string log = Path.Combine(bin, "opened.log");
+            Directory.CreateDirectory(bin);
+            File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh\necho \"$*\" >> '" + log + "'\n");
+            System.Diagnostics.Process.Start("chmod", "+x '" + Path.Combine(bin, "xdg-open") + "'").WaitForExit();
+            string path = Environment.GetEnvironmentVariable("PATH");
+            Environment.SetEnvironmentVariable("PATH", bin + ":" + path);
+            try
+            {
+                using (new StandIn())
+                using (Driver app = new Driver())
+                {
+                    app.Search("mnuSearchAll_Click", 3);
+                    app.Select("2");
+                    app.Call("toolBar_ButtonClick", app.Get<ToolBar>("toolBar"), new ToolBarButtonClickEventArgs(app.Get<ToolBarButton>("tbbStatus")));
+
+                    Assert.True(Driver.WaitFor(() => File.Exists(log)));
+                    Assert.Equal(new[] { "http://10.235.1.11" }, File.ReadAllLines(log));
+                }
+            }
+            finally
+            {
+                Environment.SetEnvironmentVariable("PATH", path);
+                Directory.Delete(bin, true);
             }
         }
 

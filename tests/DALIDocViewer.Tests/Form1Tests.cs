@@ -128,6 +128,27 @@ namespace DALIDocViewer.Tests
         }
 
         [Fact]
+        public void PictureLargerThanTheScreenIsShrunkWhole()
+        {
+            // 480x640, white with a red mark in its bottom-right corner.
+            using (Bitmap large = new Bitmap(480, 640))
+            {
+                using (Graphics g = Graphics.FromImage(large))
+                {
+                    g.Clear(Color.White);
+                    g.FillRectangle(Brushes.Red, 420, 580, 60, 60);
+                }
+                large.Save("large.png", System.Drawing.Imaging.ImageFormat.Png);
+            }
+            EditPageFile("page1.jpg", "large.png");
+            Start();
+
+            Bitmap shown = (Bitmap)Get<Image>("thumbnail");
+            Assert.Equal(new Size(240, 320), shown.Size);
+            Assert.Equal(Color.Red.ToArgb(), shown.GetPixel(230, 310).ToArgb());
+        }
+
+        [Fact]
         public void PageButtonShowsItsPage()
         {
             Start();
