@@ -1,4 +1,3 @@
-using System;
 using System.Drawing;
 using System.IO;
 using System.Windows.Forms;
@@ -89,31 +88,16 @@ namespace BMDALIManager.Tests
         [Fact]
         public void StatusButtonOpensTheSelectedControllersWebPage()
         {
-            // A stand-in for xdg-open, first on the PATH, logs its arguments.
-            string bin = Path.Combine(Path.GetTempPath(), "bmdali-xdg-" + Guid.NewGuid().ToString("N"));
-            string log = Path.Combine(bin, "opened.log");
-            Directory.CreateDirectory(bin);
-            File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh\necho \"$*\" >> '" + log + "'\n");
-            System.Diagnostics.Process.Start("chmod", "+x '" + Path.Combine(bin, "xdg-open") + "'").WaitForExit();
-            string path = Environment.GetEnvironmentVariable("PATH");
-            Environment.SetEnvironmentVariable("PATH", bin + ":" + path);
-            try
+            using (OtherPrograms programs = new OtherPrograms("xdg-open"))
+            using (new StandIn())
+            using (Driver app = new Driver())
             {
-                using (new StandIn())
-                using (Driver app = new Driver())
-                {
-                    app.Search("mnuSearchAll_Click", 3);
-                    app.Select("2");
-                    app.Call("toolBar_ButtonClick", app.Get<ToolBar>("toolBar"), new ToolBarButtonClickEventArgs(app.Get<ToolBarButton>("tbbStatus")));
+                app.Search("mnuSearchAll_Click", 3);
+                app.Select("2");
+                app.Call("toolBar_ButtonClick", app.Get<ToolBar>("toolBar"), new ToolBarButtonClickEventArgs(app.Get<ToolBarButton>("tbbStatus")));
 
-                    Assert.True(Driver.WaitFor(() => File.Exists(log)));
-                    Assert.Equal(new[] { "http://10.235.1.11" }, File.ReadAllLines(log));
-                }
-            }
-            finally
-            {
-                Environment.SetEnvironmentVariable("PATH", path);
-                Directory.Delete(bin, true);
+                Assert.True(Driver.WaitFor(() => File.Exists(programs.Log)));
+                Assert.Equal(new[] { "xdg-open http://10.235.1.11" }, File.ReadAllLines(programs.Log));
             }
         }
 

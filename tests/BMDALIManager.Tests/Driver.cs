@@ -136,6 +136,35 @@ namespace BMDALIManager.Tests
     }
 
     /// <summary>
+    /// Stand-ins for the other programs that frmMain starts, first on the PATH while this lives:
+    /// each logs its name and arguments, a line a start.
+    /// </summary>
+    class OtherPrograms : IDisposable
+    {
+        private readonly string m_Bin = Path.Combine(Path.GetTempPath(), "bmdali-programs-" + Guid.NewGuid().ToString("N"));
+        private readonly string m_Path = Environment.GetEnvironmentVariable("PATH");
+        public readonly string Log;
+
+        public OtherPrograms(params string[] names)
+        {
+            Log = Path.Combine(m_Bin, "started.log");
+            Directory.CreateDirectory(m_Bin);
+            foreach (string name in names)
+            {
+                File.WriteAllText(Path.Combine(m_Bin, name), "#!/bin/sh\necho \"$(basename \"$0\") $*\" >> '" + Log + "'\n");
+                Process.Start("chmod", "+x '" + Path.Combine(m_Bin, name) + "'").WaitForExit();
+            }
+            Environment.SetEnvironmentVariable("PATH", m_Bin + ":" + m_Path);
+        }
+
+        public void Dispose()
+        {
+            Environment.SetEnvironmentVariable("PATH", m_Path);
+            Directory.Delete(m_Bin, true);
+        }
+    }
+
+    /// <summary>
     /// The controller stand-in (stubs/Controller), started in its network namespace with the
     /// controllers of stubs/Controller/controllers.txt.
     /// </summary>

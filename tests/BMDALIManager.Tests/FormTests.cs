@@ -93,20 +93,10 @@ namespace BMDALIManager.Tests
         [Fact]
         public void OtherProgramsStartWithTheirNamesAndArguments()
         {
-            // Stand-ins for the other programs log their name and arguments.
-            string bin = Path.Combine(Path.GetTempPath(), "bmdali-programs-" + Guid.NewGuid().ToString("N"));
-            string log = Path.Combine(bin, "started.log");
-            Directory.CreateDirectory(bin);
-            foreach (string name in new[] { "dcbmtrace.exe", "BMUpdate.exe", "DCBMMonitor.exe", "helpviewer" })
-            {
-                File.WriteAllText(Path.Combine(bin, name), "#!/bin/sh\necho \"$(basename \"$0\") $*\" >> '" + log + "'\n");
-                System.Diagnostics.Process.Start("chmod", "+x '" + Path.Combine(bin, name) + "'").WaitForExit();
-            }
-            string path = Environment.GetEnvironmentVariable("PATH");
-            Environment.SetEnvironmentVariable("PATH", bin + ":" + path);
             Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", "helpviewer");
             try
             {
+                using (OtherPrograms programs = new OtherPrograms("dcbmtrace.exe", "BMUpdate.exe", "DCBMMonitor.exe", "helpviewer"))
                 using (Driver app = new Driver())
                 {
                     ToolBar toolBar = app.Get<ToolBar>("toolBar");
@@ -122,8 +112,8 @@ namespace BMDALIManager.Tests
                     app.Click("lvModules_DoubleClick");
                     app.Call("toolBar_ButtonClick", toolBar, new ToolBarButtonClickEventArgs(app.Get<ToolBarButton>("tbHelp")));
 
-                    Assert.True(Driver.WaitFor(() => File.Exists(log) && File.ReadAllLines(log).Length == 4));
-                    string[] started = File.ReadAllLines(log).OrderBy(l => l).ToArray();
+                    Assert.True(Driver.WaitFor(() => File.Exists(programs.Log) && File.ReadAllLines(programs.Log).Length == 4));
+                    string[] started = File.ReadAllLines(programs.Log).OrderBy(l => l).ToArray();
                     Assert.Equal("BMUpdate.exe ", started[0]);
                     Assert.Equal("DCBMMonitor.exe Lobby_7.mdb", started[1]);
                     Assert.Equal("dcbmtrace.exe ", started[2]);
@@ -132,9 +122,7 @@ namespace BMDALIManager.Tests
             }
             finally
             {
-                Environment.SetEnvironmentVariable("PATH", path);
                 Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", null);
-                Directory.Delete(bin, true);
             }
         }
     }
