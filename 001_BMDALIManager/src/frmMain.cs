@@ -1659,7 +1659,12 @@ namespace BMDALI_Manager
                 this.m_ListenTimeOut = AppSettings.ListenTimeOut;
 
                 // Bound to every local interface on the same port the broadcasts are sent to, so
-                // replies arrive here.
+                // replies arrive here. A search that is still listening is ended first: its socket
+                // is closed, which frees the port and ends its thread.
+                if (listener != null)
+                {
+                    listener.Close();
+                }
                 listener = new UdpClient(listenerIP);
             }
             catch (Exception exc)
@@ -1675,12 +1680,14 @@ namespace BMDALI_Manager
 
         private void Listen()
         {
+            // The socket of this search: the next search puts its own in listener.
+            UdpClient socket = listener;
             try
             {
                 while (true)
                 {
                     // Runs until Receive throws, either on a timeout or when the socket is closed.
-                    Receive(listener);
+                    Receive(socket);
                 }
             }
             catch (Exception exc)
@@ -1688,7 +1695,7 @@ namespace BMDALI_Manager
                 try
                 {
                     Console.WriteLine(exc.ToString());
-                    listener.Close();
+                    socket.Close();
                 }
                 catch (Exception) { }
             }
@@ -1765,8 +1772,9 @@ namespace BMDALI_Manager
             }
             try
             {
-                UdpClient sender = new UdpClient();
+                // The address is parsed first, so a bad one throws before a socket is opened.
                 IPEndPoint endPoint = new IPEndPoint(IPAddress.Parse(sIPAddress), GroupPort);
+                UdpClient sender = new UdpClient();
 
                 Console.WriteLine("Sending datagram : {0}", message);
                 byte[] bytes = System.Text.Encoding.ASCII.GetBytes(message);
@@ -2345,9 +2353,16 @@ namespace BMDALI_Manager
 
                 Byte uNVDelay = byte.Parse(lvModules.FocusedItem.SubItems[20].Text, System.Globalization.NumberStyles.HexNumber);
 
-                // numNVDelay also has a minimum of 10. A stored value below that throws, and the
-                // empty catch then leaves the rest of the panel unprimed.
-                numNVDelay.Value = (decimal)uNVDelay;
+                // numNVDelay also has a minimum of 10, so a smaller value is replaced with 10, its
+                // default.
+                if (uNVDelay >= 10)
+                {
+                    numNVDelay.Value = (decimal)uNVDelay;
+                }
+                else
+                {
+                    numNVDelay.Value = 10;
+                }
 
                 // The address of the selected device, used as the unicast target by UpdateDetails.
                 _SelectedIP = MakeIP();
@@ -2570,9 +2585,7 @@ namespace BMDALI_Manager
 
                 b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(12, 3));
                 sURL = sURL + "." + b.ToString("0");
-                // The URL has a space before the folder path, and it is passed to the shell
-                // unchanged.
-                sURL = sURL + " /Flash%20Storage/";
+                sURL = sURL + "/Flash%20Storage/";
                 if (Environment.OSVersion.Platform == PlatformID.Unix)
                     System.Diagnostics.Process.Start("xdg-open", "\"" + sURL + "\"");
                 else
@@ -2903,10 +2916,15 @@ namespace BMDALI_Manager
             {
                 return;
             }
+            // Nothing is sent before a device has been selected: an empty ID box would make
+            // Convert throw.
+            if (this.txtPanelID.Text.Length == 0)
+            {
+                return;
+            }
             string Msg;
             int iPanelID = Convert.ToInt32(this.txtPanelID.Text);
-            // Panel ID is written as three decimal digits, for example 7 as "007". An empty ID box
-            // makes Convert throw.
+            // Panel ID is written as three decimal digits, for example 7 as "007".
             Msg = "$" + iPanelID.ToString("000") + "001004003100*";
             Send(Msg, this.MakeIP());
         }
@@ -2914,6 +2932,10 @@ namespace BMDALI_Manager
         private void mnuTraceOff_Click(object sender, System.EventArgs e)
         {
             if (!DoChallange())
+            {
+                return;
+            }
+            if (this.txtPanelID.Text.Length == 0)
             {
                 return;
             }
@@ -2947,6 +2969,11 @@ namespace BMDALI_Manager
 
         private void mnuModeRun_Click(object sender, System.EventArgs e)
         {
+            // Nothing is sent before a device has been selected.
+            if (this.txtPanelID.Text.Length == 0)
+            {
+                return;
+            }
             string sMsg;
             int iPanelID = Convert.ToInt32(this.txtPanelID.Text);
             // Run and Stop differ only in the digit before "00*", the same way trace on and off
@@ -2957,6 +2984,10 @@ namespace BMDALI_Manager
 
         private void mnuModeStop_Click(object sender, System.EventArgs e)
         {
+            if (this.txtPanelID.Text.Length == 0)
+            {
+                return;
+            }
             string sMsg;
             int iPanelID = Convert.ToInt32(this.txtPanelID.Text);
             sMsg = "$" + iPanelID.ToString("000") + "001004001000*";

@@ -1,13 +1,17 @@
 using System;
 using System.IO;
 using System.Linq;
+using System.Net;
+using System.Net.Sockets;
+using System.Text;
 using System.Windows.Forms;
 using Xunit;
 
 namespace BMDALIManager.Tests
 {
     /// <summary>
-    /// The jobs of frmMain that need no controller.
+    /// The jobs of frmMain that need no controller stand-in: where a controller takes part, the
+    /// test sends or takes its datagrams on this machine.
     /// </summary>
     public class FormTests
     {
@@ -26,6 +30,67 @@ namespace BMDALIManager.Tests
                 Assert.Equal(new[] { "BM2660-DALI", "2000", "Run", "00204A0000FF", "010.235.001.020", "255.255.255.000",
                     "1001", "SITE9", "7", "Stairs", "North", "0", "Loop A", "Loop B", "ON", "06",
                     "000.000.000.000", "00", "32", "000.000.000.000", "0A" }, text);
+            }
+        }
+
+        /// <summary>
+        /// A search reply of firmware 2700, which sends the NV delay, from panel N at 127.0.0.N.
+        /// </summary>
+        static string Reply(int n, string nvDelay)
+        {
+            string data = "00" + "00204A0000" + n.ToString("X2") + "7F0000" + n.ToString("X2") + "FFFFFF00" + "E903" + n.ToString("X2") + "00" +
+                "DAL" + "Stairs".PadRight(30) + "North".PadRight(10) + "SITE9".PadRight(10) + "Loop A".PadRight(10) +
+                "Loop B".PadRight(10) + "000" + "06" + "2700" + "14" + "00" + "00000000" + "32" + "00000000" + nvDelay;
+            return "$" + n.ToString("000") + "502" + data.Length.ToString("000") + data + "00*";
+        }
+
+        [Fact]
+        public void UpdateGoesToTheSelectedControllerWhateverItsNVDelay()
+        {
+            using (UdpClient controller = new UdpClient(new IPEndPoint(IPAddress.Parse("127.0.0.2"), 1235)))
+            using (Driver app = new Driver())
+            {
+                app.Get<CheckBox>("chkBroadcastUpdate").Checked = false;
+                app.Call("ParseWhoAreYou", Reply(3, "0A"));
+                app.Call("ParseWhoAreYou", Reply(2, "05"));
+                app.Select("3");
+                app.Select("2");
+                app.Click("cmdUpdate_Click");
+
+                controller.Client.ReceiveTimeout = 2000;
+                IPEndPoint from = new IPEndPoint(IPAddress.Any, 0);
+                Assert.Contains("00204A000002", Encoding.ASCII.GetString(controller.Receive(ref from)));
+            }
+        }
+
+        [Fact]
+        public void ASearchListensItsWholeTimeWhileTheLastOneStillListens()
+        {
+            using (UdpClient controller = new UdpClient())
+            using (Driver app = new Driver())
+            {
+                app.Click("mnuSearchAll_Click");
+                int timeout = app.Get<int>("m_ListenTimeOut");
+                Driver.Pump(timeout * 5 / 8);
+                app.Click("mnuSearchAll_Click");
+                Driver.Pump(timeout / 2);
+
+                // A reply after the first search's time, within the second's.
+                byte[] reply = Encoding.ASCII.GetBytes(Reply(2, "0A"));
+                controller.Send(reply, reply.Length, new IPEndPoint(IPAddress.Loopback, 1235));
+                Assert.True(Driver.WaitFor(() => app.List.Items.Count == 1, 2000));
+            }
+        }
+
+        [Fact]
+        public void TraceAndModeMenusDoNothingBeforeAControllerIsSelected()
+        {
+            using (Driver app = new Driver())
+            {
+                foreach (string handler in new[] { "mnuTraceOn_Click", "mnuTraceOff_Click", "mnuModeRun_Click", "mnuModeStop_Click" })
+                {
+                    app.Click(handler);
+                }
             }
         }
 
