@@ -12,7 +12,8 @@ namespace Controllers
         private int m_ControllerID;
         private int m_LoopID;
         private string m_DB;
-        private string m_IP;
+        // Empty, not null, until a network or a test sets it: the poll compares it as text.
+        private string m_IP = string.Empty;
         private string m_DataBase;
         private int m_Level;
  

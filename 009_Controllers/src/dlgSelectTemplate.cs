@@ -55,10 +55,9 @@ namespace Controllers
         /// </summary>
         public void PrimeList(int Selection)
         {
+            OPCSupport m_OPCSupport = new OPCSupport();
             try
             {
-                OPCSupport m_OPCSupport = new OPCSupport();
-
                 m_OPCSupport.Open(m_Path);
                 ArrayList ArrtTemplates = m_OPCSupport.ListTemplates(Selection);
 
@@ -74,6 +73,7 @@ namespace Controllers
             }
             catch (Exception er)
             {
+                m_OPCSupport.Close();
                 MessageBox.Show(er.Message);
             }
 
@@ -119,6 +119,7 @@ namespace Controllers
             }
             catch (Exception er)
             {
+                m_Opc.Close();
                 MessageBox.Show(er.Message);
             }
         }
@@ -151,6 +152,7 @@ namespace Controllers
             }
             catch (Exception er)
             {
+                m_Opc.Close();
                 MessageBox.Show(er.Message);
             }
         }
@@ -212,6 +214,9 @@ namespace Controllers
             {
                 if (NewTemplate.IsDirty())
                 {
+                  // The grid holds the stored selection, so the save keeps it.
+                  m_Parent.PrimeFromTemplate(TemplateView.Grid, emTemplate.ID);
+                  TemplateView.PrimeSelection(emTemplate.Section);
                   m_Template = NewTemplate.m_Template;
                   m_Parent.SaveTemplate(TemplateView.Grid,m_Template);
                 }

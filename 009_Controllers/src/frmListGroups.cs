@@ -33,10 +33,14 @@ namespace Controllers
 
         private void cmdSearch_Click(object sender, EventArgs e)
         {
-            // Empty or non-numeric text throws here. So does a panel outside the short range or a
-            // group outside 0 to 255.
-            PanelID = short.Parse(txtPanel.Text);
-            GroupID = byte.Parse(txtGroup.Text);
+            // Empty or non-numeric text, a panel outside the short range or a group outside 0 to
+            // 255 keeps the dialog open.
+            if (!short.TryParse(txtPanel.Text, out PanelID) || !byte.TryParse(txtGroup.Text, out GroupID))
+            {
+                MessageBox.Show("PanelID and GroupID must be numbers, the group from 0 to 255");
+                DialogResult = DialogResult.None;
+                return;
+            }
             // The loop is kept as entered text, with no parsing.
             LoopID = txtLoopID.Text;
 

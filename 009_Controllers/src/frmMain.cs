@@ -1839,6 +1839,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 // Ok so maybe we failed to see the test ongoing, try again
 
+                m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
                 m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
                 if (m_NetDali.ValidateResult(retArray) == false)
                 {
@@ -1862,6 +1863,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 // Ok so maybe we failed to see the test ongoing, try again
 
+                m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
                 m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
                 if (m_NetDali.ValidateResult(retArray) == false)
                 {
@@ -2101,6 +2103,11 @@ public partial class frmMain : System.Windows.Forms.Form
                 m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
                 m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
             }
+            else
+            {
+                // Every row has had its STOP_TEST.
+                tmrStop.Enabled = false;
+            }
 
         }
 
@@ -2188,7 +2195,12 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void mnuStopAll_Click(object sender, EventArgs e)
         {
-            tmrStop.Enabled = true;
+            // Not beside a poll thread, which walks the same list position and socket.
+            if (m_PollThread == null || !m_PollThread.IsAlive)
+            {
+                m_PollPosition = -1;
+                tmrStop.Enabled = true;
+            }
         }
 
         private void mnuSelectAll_Click(object sender, EventArgs e)
@@ -2274,6 +2286,11 @@ public partial class frmMain : System.Windows.Forms.Form
                     Console.WriteLine(f.Message);
                     nMax = 1;
                 }
+                // Closed after the empty table's throw too. A failed query gives no reader.
+                if (oleDRec != null)
+                {
+                    oleDRec.Close();
+                }
 
                 //Need to reset the ID to maximum
                 m_Template.ID = nMax;
@@ -2318,12 +2335,15 @@ public partial class frmMain : System.Windows.Forms.Form
 
                         // Save the selection
                         SaveTemplate(dlgEdit.Grid, m_Template);
+                        bValue = true;
                     }
-                    catch (Exception)
+                    catch (Exception f)
                     {
+                        MessageBox.Show(f.Message);
                     }
-                    bValue = true;
                 }
+                // Also closed when the view is cancelled or the insert fails.
+                DB.Close();
             }
 
             return bValue;
@@ -2830,6 +2850,7 @@ public partial class frmMain : System.Windows.Forms.Form
             }
             catch (Exception f)
             {
+                DB.Close();
                 MessageBox.Show(f.Message);
             }
             return;
@@ -2904,6 +2925,10 @@ public partial class frmMain : System.Windows.Forms.Form
                         }
                         item.SubItems.Add(sText);
                     }
+                    // The file names no controller: the row takes its panel's, as LoadSheet does.
+                    int nPanel;
+                    int.TryParse(item.SubItems[1].Text, out nPanel);
+                    item.Tag = m_DaliHome.GetController(nPanel);
                 }
                 objReader.Close();
             }
@@ -3131,7 +3156,9 @@ public partial class frmMain : System.Windows.Forms.Form
                 if (dlg.IsDirty())
                 {
                     // Saved before the reload so PrimeFromTemplate lists devices with the new
-                    // filters.
+                    // filters. The grid first holds the stored selection, which the save keeps.
+                    PrimeFromTemplate(dlgEdit.Grid, emTemplate.ID);
+                    dlgEdit.PrimeSelection(emTemplate.Section);
                     m_Template = dlg.m_Template;
                     SaveTemplate(dlgEdit.Grid, m_Template);
                 }
@@ -3169,6 +3196,7 @@ public partial class frmMain : System.Windows.Forms.Form
             }
             catch (Exception f)
             {
+                DB.Close();
                 MessageBox.Show(f.Message);
                 return;
             }
@@ -3272,6 +3300,7 @@ public partial class frmMain : System.Windows.Forms.Form
                     dlgRep.ShowDialog();
                 }
             }
+            DB.Close();
         }
 
         private void mnuReportErrors_Click(object sender, EventArgs e)
@@ -3300,7 +3329,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 }
 
             }
-        
+            DB.Close();
         }
 
         private void mnuFileOpen_Click(object sender, EventArgs e)

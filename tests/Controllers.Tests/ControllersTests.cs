@@ -131,6 +131,43 @@ namespace Controllers.Tests
         }
 
         [Fact]
+        public void EditedTemplateKeepsItsSelectionWhenItsViewIsCancelled()
+        {
+            frmMain form = Licensed();
+            AddTest();
+            using (new Dialogs(
+                dlg =>
+                {
+                    Dialogs.Find<TextBox>(dlg, "txtDescription").Text = "Floor 1";
+                    Dialogs.Press(dlg, "cmdOK");
+                },
+                view => Dialogs.Press(view, "cmdCancel")))
+            {
+                Assert.False(form.TemplatesEdit(Store().GetTemplate(1)));
+            }
+
+            EMTemplates emTemplate = Store().GetTemplate(1);
+            Assert.Equal("Floor 1", emTemplate.Description);
+            Assert.Equal("101111", emTemplate.Section);
+        }
+
+        [Fact]
+        public void ListGroupsStaysOpenForAPanelThatIsNoNumber()
+        {
+            frmListGroups groups = new frmListGroups();
+            groups.Show();
+            Dialogs.Find<TextBox>(groups, "txtPanel").Text = "North";
+            Dialogs.Find<TextBox>(groups, "txtGroup").Text = "3";
+            using (new Dialogs(box => Dialogs.Press(box, "OK")))
+            {
+                Dialogs.Press(groups, "cmdSearch");
+            }
+            Assert.True(groups.Visible);
+            Assert.Equal(DialogResult.None, groups.DialogResult);
+            groups.Close();
+        }
+
+        [Fact]
         public void NewTestIsRecordedWithTheTemplatesDevices()
         {
             frmMain form = Licensed();
