@@ -243,6 +243,10 @@ namespace DALIDocViewer
             }
             catch (Exception exc)
             {
+                if (m_File != null)
+                {
+                    m_File.Close();
+                }
                 Console.WriteLine();
             }
             return null;
@@ -257,8 +261,8 @@ namespace DALIDocViewer
  
                 // An empty Image name skips loading entirely, so the previous page's picture stays
                 // in thumbnail. A named image that fails to open sends the viewer to page 0 with
-                // the screen on.
-                if (m_PageHome.Pages[m_CurrentPage].Image.Length > 0 && !OpenImage(m_PageHome.Pages[m_CurrentPage].Image))
+                // the screen on; page 0 itself is then shown without its picture.
+                if (m_PageHome.Pages[m_CurrentPage].Image.Length > 0 && !OpenImage(m_PageHome.Pages[m_CurrentPage].Image) && m_CurrentPage != 0)
                 {
 
                     CallHomePage();
@@ -524,7 +528,7 @@ namespace DALIDocViewer
                 {
                     // Labels are stored in config coordinates, so the offset is subtracted to
                     // place them on the panel.
-                    PaintAt(e.Graphics, new Point(Mbutton.X, Mbutton.Y - m_Offset), new SolidBrush(Color.Black), "Arial", 12, Mbutton.Caption);
+                    PaintAt(e.Graphics, new Point(Mbutton.X, Mbutton.Y - m_Offset), Brushes.Black, "Arial", 12, Mbutton.Caption);
                 }
 
             }
@@ -547,6 +551,7 @@ namespace DALIDocViewer
             {
                 g.DrawString(sText, fnt, brColor, ptAt.X, ptAt.Y);
             }
+            fnt.Dispose();
         }
         catch (Exception exc)
         {
@@ -633,10 +638,13 @@ namespace DALIDocViewer
                 // ASCII encoding turns any non-ASCII character into '?'.
                 Byte[] sendBytes = Encoding.ASCII.GetBytes(sendString);
                 groupClient.Send(sendBytes, sendBytes.Length, groupEP);
-                groupClient.Close();
             }
             catch
             {
+            }
+            finally
+            {
+                groupClient.Close();
             }
         }
         /// <summary>
@@ -656,18 +664,23 @@ namespace DALIDocViewer
             // Each field is written as two hex digits, for example hour 14 as "0E" and second 30
             // as "1E". The year is counted from 2000.
             sendString += dt.Day.ToString("X2") + dt.Month.ToString("X2") + nYear.ToString("X2") + dt.Hour.ToString("X2") + dt.Minute.ToString("X2") + dt.Second.ToString("X2");
-            // The sequence number is written as four hex digits, so 1 becomes "0001".
+            // The sequence number is written as four hex digits, so 1 becomes "0001", and counts up
+            // with each message, wrapping after FFFF.
             sendString += "9999" + m_Seq.ToString("X4");
+            m_Seq = (m_Seq + 1) & 0xFFFF;
             sendString += sCmd;
             sOutputString = sendString;
             try
             {
                 Byte[] sendBytes = Encoding.ASCII.GetBytes(sOutputString);
                 groupClient.Send(sendBytes, sendBytes.Length, groupEP);
-                groupClient.Close();
             }
             catch
             {
+            }
+            finally
+            {
+                groupClient.Close();
             }
         }
 
@@ -778,7 +791,7 @@ namespace DALIDocViewer
                     Mbutton = m_PageHome.Pages[m_CurrentPage].Buttons[i];
                     if (Mbutton.Type == 5)
                     {
-                        PaintAt(e.Graphics, new Point(Mbutton.X, Mbutton.Y - m_Offset), new SolidBrush(Color.Black), "Arial", 12, Mbutton.Caption);
+                        PaintAt(e.Graphics, new Point(Mbutton.X, Mbutton.Y - m_Offset), Brushes.Black, "Arial", 12, Mbutton.Caption);
                     }
 
                 }

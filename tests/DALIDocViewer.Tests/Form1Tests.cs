@@ -149,6 +149,16 @@ namespace DALIDocViewer.Tests
         }
 
         [Fact]
+        public void FirstPageWhosePictureFailsToLoadIsShownWithoutIt()
+        {
+            File.Delete("page1.jpg");
+            Start();
+
+            Assert.Equal("DALI Maps: Ground floor", m_Form.Text);
+            Assert.Equal("Floor 1", Get<Button>("cmdCommand01").Text);
+        }
+
+        [Fact]
         public void PageButtonShowsItsPage()
         {
             Start();
