@@ -32,7 +32,8 @@ namespace DaliSpy
     /// <summary>
     /// Receives one trace line: "#", day, month, year-2000, hour, minute, second as hex pairs,
     /// a 4-character panel, a 4-hex sequence, a 2-digit trace type, then the data. Shows and
-    /// saves it through the trace class of its type; a type with no class is skipped.
+    /// saves it through the trace class of its type; a type with no class is skipped, and a line
+    /// that can't be saved is reported on the error output.
     /// </summary>
     internal static void Listen(UdpClient listener, SpySupport db)
     {
@@ -59,7 +60,15 @@ namespace DaliSpy
       {
         Console.WriteLine(info);
       }
-      trace.Save(db);
+      try
+      {
+        trace.Save(db);
+      }
+      catch (Exception e)
+      {
+        // The line is not stored; the listener goes on with the next one.
+        Console.Error.WriteLine("Not stored: " + e.Message);
+      }
     }
 
     static int Hex(string line, int start, int length)

@@ -23,12 +23,11 @@ Public Class SpySupport
             Dim MdbConnectionString As String
             MdbConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + dbname + ";User Id=admin;Password=;"
             cnSQL = New OleDbConnection(MdbConnectionString)
-            ' Open failures are swallowed. Later calls then fail inside their own catches and do
-            ' nothing.
+            ' An open failure, such as a missing file, is thrown to the caller.
             cnSQL.Open()
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -79,18 +78,18 @@ Public Class SpySupport
             dataCommand = New OleDbCommand(strSQL, cnSQL)
             dataCommand.ExecuteNonQuery()
             dataCommand.Dispose()
-        Catch e As System.Data.SqlClient.SqlException
-
+        Catch e As System.Data.OleDb.OleDbException
+            Throw
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
     Public Sub InsertTrace(ByVal Day As Integer, ByVal Month As Integer, ByVal Year As Integer, ByVal Hour As Integer, ByVal Min As Integer, ByVal Sec As Integer, ByVal PanelID As Integer, ByVal TransID As Integer, ByVal TraceType As Integer, ByVal P1 As Integer, ByVal P2 As Integer, ByVal P3 As Integer, ByVal P4 As Integer, ByVal P5 As Integer, ByVal P6 As Integer, ByVal P7 As Integer, ByVal Note As String)
 
         Try
-            ' A Nothing note throws here and is swallowed, so no row is written. An empty note is
-            ' stored as a single space instead.
+            ' A Nothing note throws here, so no row is written. An empty note is stored as a single
+            ' space instead.
             If (Note.Length < 1) Then
                 Note = " "
             End If
@@ -111,7 +110,7 @@ Public Class SpySupport
             dataCommand.Dispose()
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
