@@ -13,7 +13,7 @@ Public Class OPCSupport
     Private cnSQL As OleDbConnection
 
     ''' <summary>
-    ''' Failure is only written to the console; later queries then fail inside their own handlers.
+    ''' Failure is written to the console and thrown to the caller.
     ''' </summary>
     Public Sub Open(ByVal dbName As String)
 
@@ -25,6 +25,7 @@ Public Class OPCSupport
             Console.WriteLine("Good " & dbName)
         Catch e As Exception
             Console.WriteLine("Bad " & dbName)
+            Throw
         End Try
 
     End Sub 'Open
@@ -41,8 +42,7 @@ Public Class OPCSupport
     End Sub 'Close
 
     ''' <summary>
-    ''' The caller owns the returned reader and must close it; Nothing is returned on any error, so
-    ''' a caller's Read then throws into its own Catch.
+    ''' The caller owns the returned reader and must close it; an error is thrown to the caller.
     ''' </summary>
     Public Function RetrieveList(ByVal strSQL As String) As OleDbDataReader
         Try
@@ -50,7 +50,9 @@ Public Class OPCSupport
             Dim results As OleDbDataReader = command.ExecuteReader()
             Return results
         Catch E As OleDbException
+            Throw
         Catch ex As Exception
+            Throw
         End Try
         Return Nothing
     End Function
