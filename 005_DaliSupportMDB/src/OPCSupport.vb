@@ -67,6 +67,7 @@ Public Class OPCSupport
 
             ExecuteSql(SQL)
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -76,6 +77,7 @@ Public Class OPCSupport
                                 "WHERE Unit = " + Panel.ToString + " AND Area = '" + Replace(UnitType, "'", "''") + "' AND Channel = " + ID.ToString
             ExecuteSql(SQL)
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -131,7 +133,7 @@ Public Class OPCSupport
             ' run a second command while a reader is still open on it.
             dr.Close()
             ' Clearing WriteFlag here means each command set by SetControlCommand is returned
-            ' once. If ClearCommand fails silently, the same row will be returned again.
+            ' once. If ClearCommand fails, Panel = 0 is returned and the row stays pending.
             If Panel > 0 Then ClearCommand(Panel, UnitType, ID)
         Catch ex As Exception
             Try
@@ -152,6 +154,7 @@ Public Class OPCSupport
 
             ExecuteSql(SQL)
         Catch ex As Exception
+            Throw
         End Try
 
 
