@@ -131,6 +131,7 @@ namespace Settings
 					Edit.Prime(File);
 					Edit.ShowDialog();
 				}
+				Edit.Dispose();
 			}
 
         protected override void Dispose(bool disposing)
