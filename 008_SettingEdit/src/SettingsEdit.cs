@@ -79,8 +79,9 @@ namespace SettingEdit
         //
         public void Prime(int nButton, String sData)
         {
-            // If a string is too short, null or has a non-numeric field, filling stops at that
-            // field. Fields already set keep their values and the caller gets no error.
+            // If a string is too short, null, has a non-numeric field or a flag byte with no
+            // cboFlags item, filling stops at that field. Fields already set keep their values
+            // and the caller gets no error.
             try
             {
                 m_Button = nButton;
@@ -156,6 +157,9 @@ namespace SettingEdit
                     cboGlueID.SelectedIndex = Int32.Parse(sData.Substring(12, 3)) - 1;
                     int nFlags = Int32.Parse(sData.Substring(15, 2), System.Globalization.NumberStyles.HexNumber);
                     CmdRoot oRoot = GetRoot((byte)nFlags);
+                    if (oRoot == null || oRoot.GetIndex() < 0) {
+                        return;
+                    }
                     cboFlags.SelectedIndex = (int)oRoot.GetIndex();
                     int nCommand = oRoot.SetValue(Byte.Parse(sData.Substring(17, 2), System.Globalization.NumberStyles.HexNumber));
                     
@@ -186,6 +190,9 @@ namespace SettingEdit
                     // 8.
                     int nFlags = Int32.Parse(sData.Substring(6, 2), System.Globalization.NumberStyles.HexNumber);
                     CmdRoot oRoot = GetRoot((byte)nFlags);
+                    if (oRoot == null || oRoot.GetIndex() < 0) {
+                        return;
+                    }
                     cboFlags.SelectedIndex = (int)oRoot.GetIndex();
                     int nCommand = oRoot.SetValue(Byte.Parse(sData.Substring(8, 2), System.Globalization.NumberStyles.HexNumber));
                     cboCommands.SelectedIndex = nCommand;
@@ -382,7 +389,9 @@ namespace SettingEdit
                 case 1: { oRoot = new DaliTimers(); break; }
                 case 135: { break; }
             }
-            oRoot.SetCombo(cboFlags);
+            if (oRoot != null) {
+                oRoot.SetCombo(cboFlags);
+            }
             return (oRoot);
         }
         private void cboFlags_SelectedIndexChanged(object sender, EventArgs e)

@@ -19,5 +19,14 @@ namespace SettingEdit.Tests
 
             Assert.Equal(data, edit.Extract());
         }
+
+        [Fact]
+        public void AFlagByteWithNoItemInTheListStillLeavesAButtonToExtract()
+        {
+            SettingsEdit edit = new SettingsEdit();
+            edit.Prime(4, "MON00101500700189E3");   // 89: cancel override, not in the flags list
+
+            Assert.StartsWith("MON001015007001", edit.Extract());
+        }
     }
 }
