@@ -57,8 +57,7 @@ Public Class SpySupport
         Try
             dataCommand = New OleDbCommand(strSQL, cnSQL)
             ' The caller owns the returned reader and must close it. The connection stays open.
-            Dim dataReader As OleDbDataReader = dataCommand.ExecuteReader()
-            Return dataReader
+            Return dataCommand.ExecuteReader()
         Catch e As System.Data.OleDb.OleDbException
 
         Catch ex As Exception
