@@ -92,12 +92,12 @@ Public Class SpySupport
             If (Note.Length < 1) Then
                 Note = " "
             End If
-            Dim ds As String
+            Dim dateStamp As String
             ' Jet date literal with the month before the day, each part zero-padded, e.g.
             ' #MM-dd-yyyy HH:mm:ss#.
-            ds = "#" + Month.ToString("00") + "-" + Day.ToString("00") + "-" + Year.ToString("0000") + " " + Hour.ToString("00") + ":" + Min.ToString("00") + ":" + Sec.ToString("00") + "#"
+            dateStamp = "#" + Month.ToString("00") + "-" + Day.ToString("00") + "-" + Year.ToString("0000") + " " + Hour.ToString("00") + ":" + Min.ToString("00") + ":" + Sec.ToString("00") + "#"
 
-            Dim SqlString As String = "INSERT INTO TraceData (DateStamp,PanelID,TransactionID,TraceType,Param1,Param2,Param3,Param4,Param5,Param6,Param7,[Notes]) VALUES (" + ds + ", "
+            Dim SqlString As String = "INSERT INTO TraceData (DateStamp,PanelID,TransactionID,TraceType,Param1,Param2,Param3,Param4,Param5,Param6,Param7,[Notes]) VALUES (" + dateStamp + ", "
             SqlString = SqlString + PanelID.ToString + "," + TransID.ToString + "," + TraceType.ToString + ", "
             ' The note is the only value passed as a parameter. OLE DB binds the ? marker by
             ' position, so the "@Notes" name does not matter, but there must stay exactly one
