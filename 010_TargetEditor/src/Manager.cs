@@ -36,18 +36,18 @@ namespace TargetEditor
             {
                 // The getter builds a fresh array on every read, so changing the returned array
                 // leaves the list as it was; use AddItem to add controllers.
-                Controller[] simulations = new Controller[listControllers.Count];
-                listControllers.CopyTo(simulations);
-                return simulations;
+                Controller[] controllers = new Controller[listControllers.Count];
+                listControllers.CopyTo(controllers);
+                return controllers;
             }
             set
             {
                 // Null leaves the list unchanged. Any other array replaces the list, and an empty
                 // one clears it.
                 if (value == null) return;
-                Controller[] simulations = (Controller[])value;
+                Controller[] controllers = (Controller[])value;
                 listControllers.Clear();
-                foreach (Controller simulation in simulations) listControllers.Add(simulation);
+                foreach (Controller controller in controllers) listControllers.Add(controller);
             }
         }
         public int AddItem(Controller item)
@@ -59,8 +59,8 @@ namespace TargetEditor
         {
             // Clears the view first so that repeated calls don't duplicate entries.
             pView.Items.Clear();
-            foreach (Controller profile in listControllers)
-                pView.Items.Add(profile.Ident);
+            foreach (Controller controller in listControllers)
+                pView.Items.Add(controller.Ident);
         }
     }
 
