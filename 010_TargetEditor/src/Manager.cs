@@ -45,9 +45,8 @@ namespace TargetEditor
                 // Null leaves the list unchanged. Any other array replaces the list, and an empty
                 // one clears it.
                 if (value == null) return;
-                Controller[] controllers = (Controller[])value;
                 listControllers.Clear();
-                foreach (Controller controller in controllers) listControllers.Add(controller);
+                foreach (Controller controller in value) listControllers.Add(controller);
             }
         }
         public int AddItem(Controller item)
