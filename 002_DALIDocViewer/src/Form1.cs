@@ -75,7 +75,7 @@ namespace DALIDocViewer
         private int m_Seq = 1;
         private int m_Offset;
         private DateTime m_LastPress;
-        private bool m_SceenOn;
+        private bool m_ScreenOn;
 		private string m_FileExists;
 		private string m_FileRestart;
         private System.Windows.Forms.Timer tmrRestart;
@@ -137,7 +137,7 @@ namespace DALIDocViewer
             {
                 System.Windows.Forms.Cursor.Current = Cursors.WaitCursor;
 
-                m_SceenOn = true;
+                m_ScreenOn = true;
                 m_PageHome = new PageHome();
                 m_AutoLoad = true;
 
@@ -1055,7 +1055,7 @@ namespace DALIDocViewer
                     m_LastPress = DateTime.Now;
                     // While the screen is off, a key press only wakes it and shows page 0. The key
                     // itself is not fired, and CallHomePage clears the status.
-                    if (!m_SceenOn)
+                    if (!m_ScreenOn)
                     {
                         CallHomePage();
                         return;
@@ -1071,10 +1071,10 @@ namespace DALIDocViewer
                     if (m_PageHome.ScreenTimeout > 0)
                     {
 
-                        if (tsElapsed.TotalMinutes > m_PageHome.ScreenTimeout && m_SceenOn)
+                        if (tsElapsed.TotalMinutes > m_PageHome.ScreenTimeout && m_ScreenOn)
                         {
                             AdvLibSetScreenOff();
-                            m_SceenOn = false;
+                            m_ScreenOn = false;
                         }
                     }
 
@@ -1125,7 +1125,7 @@ namespace DALIDocViewer
             {
                 // The screen is marked on before switching page, so the idle check restarts from
                 // the on state.
-                m_SceenOn = true;
+                m_ScreenOn = true;
                 AdvLibSetScreenOn();
                 SetCurrentPage(0);
                 m_ButtonStatus = 0;

@@ -247,12 +247,12 @@ namespace DALIDocViewer.Tests
             Field("m_LastPress").SetValue(m_Form, DateTime.Now.AddMinutes(-6));
 
             Call("tmrButtons_Tick", null, EventArgs.Empty);
-            Assert.False(Get<bool>("m_SceenOn"));
+            Assert.False(Get<bool>("m_ScreenOn"));
 
             PressKeys(1);
             Call("tmrButtons_Tick", null, EventArgs.Empty);
 
-            Assert.True(Get<bool>("m_SceenOn"));
+            Assert.True(Get<bool>("m_ScreenOn"));
             // The waking key is not fired: its action would have shown page 1.
             Assert.Equal("DALI Maps: Ground floor", m_Form.Text);
         }
