@@ -76,7 +76,7 @@ namespace DALIDocViewer
         private int m_Offset;
         private DateTime m_LastPress;
         private bool m_ScreenOn;
-		private string m_FileExists;
+		private string m_ExitFile;
 		private string m_FileRestart;
         private System.Windows.Forms.Timer tmrRestart;
         /// <summary>
@@ -173,7 +173,7 @@ namespace DALIDocViewer
                 }
                 // These marker paths stay null until this point; File.Exists returns false for
                 // null.
-                m_FileExists = Path.Combine(AppPath, "ExitFile.txt");
+                m_ExitFile = Path.Combine(AppPath, "ExitFile.txt");
 				m_FileRestart = Path.Combine(AppPath, "RestartFile.txt");
 
 
@@ -1094,9 +1094,9 @@ namespace DALIDocViewer
 					// Key 7 quits only if ExitFile.txt exists. The file is deleted so the next
 					// start does not quit at once, and the exit itself happens on the following
 					// tick. Key 7's configured action still fires on this tick.
-					if( File.Exists(m_FileExists))
+					if( File.Exists(m_ExitFile))
 					{
-						File.Delete(m_FileExists);
+						File.Delete(m_ExitFile);
 						m_Exit=true;
 					}
 				}
