@@ -970,7 +970,7 @@ namespace DALIDocViewer
         public void PollButtons()
         {
             int intHandle = -1;
-            IntPtr intHandle2;
+            IntPtr eventHandle;
             int intEventResult;
 
             int dwBytesReturned = 0;
@@ -988,8 +988,8 @@ namespace DALIDocViewer
                     m_ButtonStatus = -1;
                 }
 
-                intHandle2 = CommAPI.CreateEvent(false, false, "ButtonGPIOEvent");
-                if (intHandle2 == (System.IntPtr)0)
+                eventHandle = CommAPI.CreateEvent(false, false, "ButtonGPIOEvent");
+                if (eventHandle == (System.IntPtr)0)
                 {
                     m_ButtonStatus = -2;
                 }
@@ -1001,7 +1001,7 @@ namespace DALIDocViewer
                         // The 50 ms timeout makes the loop re-check m_Exit at least that often,
                         // even when no key event arrives.
                         intEventResult = CommAPI.
-                        WaitForSingleObject(intHandle2, 50);
+                        WaitForSingleObject(eventHandle, 50);
 
                         // A result of 0 means the event was signalled.
                         if (intEventResult == 0)
