@@ -989,7 +989,7 @@ namespace DALIDocViewer
                 }
 
                 eventHandle = CommAPI.CreateEvent(false, false, "ButtonGPIOEvent");
-                if (eventHandle == (System.IntPtr)0)
+                if (eventHandle == IntPtr.Zero)
                 {
                     m_ButtonStatus = -2;
                 }
@@ -1012,7 +1012,7 @@ namespace DALIDocViewer
                                             4097,
                                             commandBytes, commandBytes.Length,
                                             dataOutput, dataOutput.Length,
-                                            ref dwBytesReturned, (IntPtr)0);
+                                            ref dwBytesReturned, IntPtr.Zero);
                                 // The four bytes are added, not OR-ed, so a single key bit gives
                                 // 1, 2, 4 and so on up to 64. Sums that match no single bit map to
                                 // no key in tmrButtons_Tick.
