@@ -230,14 +230,14 @@ namespace DALIDocViewer
         {
             try
             {
-                XmlSerializer xmlDoc = new XmlSerializer(typeof(PageHome));
+                XmlSerializer serializer = new XmlSerializer(typeof(PageHome));
                 m_File = new FileStream(fileName, System.IO.FileMode.Open);
                 XmlReaderSettings settings = new XmlReaderSettings();
                 // DTDs are rejected, so a config file carrying a DOCTYPE fails to load and
                 // PageHomeLoad returns null.
                 settings.ProhibitDtd = true;
                 XmlReader reader = XmlReader.Create(m_File, settings);
-                PageHome hMimic = (PageHome)xmlDoc.Deserialize(reader);
+                PageHome hMimic = (PageHome)serializer.Deserialize(reader);
                 m_File.Close();
                 return hMimic;
             }
