@@ -632,11 +632,10 @@ namespace DALIDocViewer
             UdpClient groupClient = new UdpClient();
             IPEndPoint groupEP = new IPEndPoint(GroupAddress, GroupPort);
 
-            string sendString = sCmd;
             try
             {
                 // ASCII encoding turns any non-ASCII character into '?'.
-                Byte[] sendBytes = Encoding.ASCII.GetBytes(sendString);
+                Byte[] sendBytes = Encoding.ASCII.GetBytes(sCmd);
                 groupClient.Send(sendBytes, sendBytes.Length, groupEP);
             }
             catch
@@ -657,7 +656,6 @@ namespace DALIDocViewer
             IPEndPoint groupEP = new IPEndPoint(GroupAddress, TracePort);
 
             string sendString = string.Empty;
-            string sOutputString = string.Empty;
             DateTime dt = DateTime.Now;
             int nYear = dt.Year - 2000;
             sendString = "#";
@@ -669,10 +667,9 @@ namespace DALIDocViewer
             sendString += "9999" + m_Seq.ToString("X4");
             m_Seq = (m_Seq + 1) & 0xFFFF;
             sendString += sCmd;
-            sOutputString = sendString;
             try
             {
-                Byte[] sendBytes = Encoding.ASCII.GetBytes(sOutputString);
+                Byte[] sendBytes = Encoding.ASCII.GetBytes(sendString);
                 groupClient.Send(sendBytes, sendBytes.Length, groupEP);
             }
             catch
