@@ -317,7 +317,6 @@ namespace DALIDocViewer
         }
         private void SetButtons(Button ButtonPointer, int nButton)
         {
-            Rectangle rc = ClientRectangle;
             int x, y;
             string sCaption = string.Empty;
             if (m_PageHome.Pages[m_CurrentPage].Buttons[nButton].Enabled)
