@@ -434,7 +434,7 @@ namespace DALIDocViewer
             // 240x180 and 300x640 becomes 150x320.
             Size newdimensions = ShrinkToDimensions(loadedImage.Width, loadedImage.Height, 240, 320);
         
-            thumbnail = ResizeImage(loadedImage, new Size(newdimensions.Width,newdimensions.Height));
+            thumbnail = ResizeImage(loadedImage, newdimensions);
         }
         catch (Exception exc1)
         {
