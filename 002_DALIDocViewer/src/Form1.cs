@@ -542,10 +542,9 @@ namespace DALIDocViewer
         try
         {
             Font fnt = new Font(sFont, Size, FontStyle.Regular);
-            float Height = fnt.Size;
             // The text is lifted by the font size, so the configured point marks roughly the
             // bottom of the text. For example, Y 100 with offset 20 and size 12 draws at 68.
-            ptAt.Y -= (int)Height;
+            ptAt.Y -= (int)fnt.Size;
             if (sText.Length > 0)
             {
                 g.DrawString(sText, fnt, brColor, ptAt.X, ptAt.Y);
