@@ -537,11 +537,11 @@ namespace DALIDocViewer
             Console.WriteLine(exc);
         }
     }
-    private void PaintAt(Graphics g, Point ptAt, Brush brColor, string sFont, int Size, string sText)
+    private void PaintAt(Graphics g, Point ptAt, Brush brColor, string sFont, int fontSize, string sText)
     {
         try
         {
-            Font fnt = new Font(sFont, Size, FontStyle.Regular);
+            Font fnt = new Font(sFont, fontSize, FontStyle.Regular);
             // The text is lifted by the font size, so the configured point marks roughly the
             // bottom of the text. For example, Y 100 with offset 20 and size 12 draws at 68.
             ptAt.Y -= (int)fnt.Size;
