@@ -894,14 +894,14 @@ namespace DALIDocViewer
         {
             try
             {
-                Point PtAdj = new Point();
-                PtAdj.X = e.X;
+                Point ptMouse = new Point();
+                ptMouse.X = e.X;
                 // StillInsideButtons adds m_Offset itself.
-                PtAdj.Y = e.Y;
+                ptMouse.Y = e.Y;
                 // Movement matters only while a repeat is running.
                 if (tmrLongDown.Enabled)
                 {
-                    StillInsideButtons(PtAdj);
+                    StillInsideButtons(ptMouse);
                 }
             }
             catch (Exception exc)
