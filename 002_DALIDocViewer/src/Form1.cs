@@ -167,7 +167,7 @@ namespace DALIDocViewer
                     // Startup carries on if the device library cannot be initialised.
                     AdvLibInit();
                 }
-                catch (Exception exsc)
+                catch (Exception exc)
                 {
 
                 }
@@ -212,7 +212,7 @@ namespace DALIDocViewer
                         nOldPage = m_CurrentPage;
                         LoadCurrentPage();
                     }
-                    catch (Exception ECu)
+                    catch (Exception exc)
                     {
                         m_CurrentPage = nOldPage;
                     }
@@ -436,9 +436,9 @@ namespace DALIDocViewer
         
             thumbnail = ResizeImage(loadedImage, newdimensions);
         }
-        catch (Exception exc1)
+        catch (Exception exc)
         {
-            Console.WriteLine(exc1);
+            Console.WriteLine(exc);
         }
     }
 
