@@ -75,8 +75,8 @@ namespace DALIDocViewer
         private int m_Seq = 1;
         private int m_Offset;
         private DateTime m_LastPress;
-        private bool m_SceenOn;
-		private string m_FileExists;
+        private bool m_ScreenOn;
+		private string m_ExitFile;
 		private string m_FileRestart;
         private System.Windows.Forms.Timer tmrRestart;
         /// <summary>
@@ -137,7 +137,7 @@ namespace DALIDocViewer
             {
                 System.Windows.Forms.Cursor.Current = Cursors.WaitCursor;
 
-                m_SceenOn = true;
+                m_ScreenOn = true;
                 m_PageHome = new PageHome();
                 m_AutoLoad = true;
 
@@ -167,13 +167,13 @@ namespace DALIDocViewer
                     // Startup carries on if the device library cannot be initialised.
                     AdvLibInit();
                 }
-                catch (Exception exsc)
+                catch (Exception exc)
                 {
 
                 }
                 // These marker paths stay null until this point; File.Exists returns false for
                 // null.
-                m_FileExists = Path.Combine(AppPath, "ExitFile.txt");
+                m_ExitFile = Path.Combine(AppPath, "ExitFile.txt");
 				m_FileRestart = Path.Combine(AppPath, "RestartFile.txt");
 
 
@@ -212,7 +212,7 @@ namespace DALIDocViewer
                         nOldPage = m_CurrentPage;
                         LoadCurrentPage();
                     }
-                    catch (Exception ECu)
+                    catch (Exception exc)
                     {
                         m_CurrentPage = nOldPage;
                     }
@@ -230,14 +230,14 @@ namespace DALIDocViewer
         {
             try
             {
-                XmlSerializer xmlDoc = new XmlSerializer(typeof(PageHome));
+                XmlSerializer serializer = new XmlSerializer(typeof(PageHome));
                 m_File = new FileStream(fileName, System.IO.FileMode.Open);
                 XmlReaderSettings settings = new XmlReaderSettings();
                 // DTDs are rejected, so a config file carrying a DOCTYPE fails to load and
                 // PageHomeLoad returns null.
                 settings.ProhibitDtd = true;
                 XmlReader reader = XmlReader.Create(m_File, settings);
-                PageHome hMimic = (PageHome)xmlDoc.Deserialize(reader);
+                PageHome hMimic = (PageHome)serializer.Deserialize(reader);
                 m_File.Close();
                 return hMimic;
             }
@@ -317,7 +317,6 @@ namespace DALIDocViewer
         }
         private void SetButtons(Button ButtonPointer, int nButton)
         {
-            Rectangle rc = ClientRectangle;
             int x, y;
             string sCaption = string.Empty;
             if (m_PageHome.Pages[m_CurrentPage].Buttons[nButton].Enabled)
@@ -435,11 +434,11 @@ namespace DALIDocViewer
             // 240x180 and 300x640 becomes 150x320.
             Size newdimensions = ShrinkToDimensions(loadedImage.Width, loadedImage.Height, 240, 320);
         
-            thumbnail = ResizeImage(loadedImage, new Size(newdimensions.Width,newdimensions.Height));
+            thumbnail = ResizeImage(loadedImage, newdimensions);
         }
-        catch (Exception exc1)
+        catch (Exception exc)
         {
-            Console.WriteLine(exc1);
+            Console.WriteLine(exc);
         }
     }
 
@@ -538,15 +537,14 @@ namespace DALIDocViewer
             Console.WriteLine(exc);
         }
     }
-    private void PaintAt(Graphics g, Point ptAt, Brush brColor, string sFont, int Size, string sText)
+    private void PaintAt(Graphics g, Point ptAt, Brush brColor, string sFont, int fontSize, string sText)
     {
         try
         {
-            Font fnt = new Font(sFont, Size, FontStyle.Regular);
-            float Height = fnt.Size;
+            Font fnt = new Font(sFont, fontSize, FontStyle.Regular);
             // The text is lifted by the font size, so the configured point marks roughly the
             // bottom of the text. For example, Y 100 with offset 20 and size 12 draws at 68.
-            ptAt.Y -= (int)Height;
+            ptAt.Y -= (int)fnt.Size;
             if (sText.Length > 0)
             {
                 g.DrawString(sText, fnt, brColor, ptAt.X, ptAt.Y);
@@ -632,11 +630,10 @@ namespace DALIDocViewer
             UdpClient groupClient = new UdpClient();
             IPEndPoint groupEP = new IPEndPoint(GroupAddress, GroupPort);
 
-            string sendString = sCmd;
             try
             {
                 // ASCII encoding turns any non-ASCII character into '?'.
-                Byte[] sendBytes = Encoding.ASCII.GetBytes(sendString);
+                Byte[] sendBytes = Encoding.ASCII.GetBytes(sCmd);
                 groupClient.Send(sendBytes, sendBytes.Length, groupEP);
             }
             catch
@@ -657,7 +654,6 @@ namespace DALIDocViewer
             IPEndPoint groupEP = new IPEndPoint(GroupAddress, TracePort);
 
             string sendString = string.Empty;
-            string sOutputString = string.Empty;
             DateTime dt = DateTime.Now;
             int nYear = dt.Year - 2000;
             sendString = "#";
@@ -669,10 +665,9 @@ namespace DALIDocViewer
             sendString += "9999" + m_Seq.ToString("X4");
             m_Seq = (m_Seq + 1) & 0xFFFF;
             sendString += sCmd;
-            sOutputString = sendString;
             try
             {
-                Byte[] sendBytes = Encoding.ASCII.GetBytes(sOutputString);
+                Byte[] sendBytes = Encoding.ASCII.GetBytes(sendString);
                 groupClient.Send(sendBytes, sendBytes.Length, groupEP);
             }
             catch
@@ -899,14 +894,14 @@ namespace DALIDocViewer
         {
             try
             {
-                Point PtAdj = new Point();
-                PtAdj.X = e.X;
+                Point ptMouse = new Point();
+                ptMouse.X = e.X;
                 // StillInsideButtons adds m_Offset itself.
-                PtAdj.Y = e.Y;
+                ptMouse.Y = e.Y;
                 // Movement matters only while a repeat is running.
                 if (tmrLongDown.Enabled)
                 {
-                    StillInsideButtons(PtAdj);
+                    StillInsideButtons(ptMouse);
                 }
             }
             catch (Exception exc)
@@ -970,7 +965,7 @@ namespace DALIDocViewer
         public void PollButtons()
         {
             int intHandle = -1;
-            IntPtr intHandle2;
+            IntPtr eventHandle;
             int intEventResult;
 
             int dwBytesReturned = 0;
@@ -988,8 +983,8 @@ namespace DALIDocViewer
                     m_ButtonStatus = -1;
                 }
 
-                intHandle2 = CommAPI.CreateEvent(false, false, "ButtonGPIOEvent");
-                if (intHandle2 == (System.IntPtr)0)
+                eventHandle = CommAPI.CreateEvent(false, false, "ButtonGPIOEvent");
+                if (eventHandle == IntPtr.Zero)
                 {
                     m_ButtonStatus = -2;
                 }
@@ -1001,7 +996,7 @@ namespace DALIDocViewer
                         // The 50 ms timeout makes the loop re-check m_Exit at least that often,
                         // even when no key event arrives.
                         intEventResult = CommAPI.
-                        WaitForSingleObject(intHandle2, 50);
+                        WaitForSingleObject(eventHandle, 50);
 
                         // A result of 0 means the event was signalled.
                         if (intEventResult == 0)
@@ -1012,7 +1007,7 @@ namespace DALIDocViewer
                                             4097,
                                             commandBytes, commandBytes.Length,
                                             dataOutput, dataOutput.Length,
-                                            ref dwBytesReturned, (IntPtr)0);
+                                            ref dwBytesReturned, IntPtr.Zero);
                                 // The four bytes are added, not OR-ed, so a single key bit gives
                                 // 1, 2, 4 and so on up to 64. Sums that match no single bit map to
                                 // no key in tmrButtons_Tick.
@@ -1055,7 +1050,7 @@ namespace DALIDocViewer
                     m_LastPress = DateTime.Now;
                     // While the screen is off, a key press only wakes it and shows page 0. The key
                     // itself is not fired, and CallHomePage clears the status.
-                    if (!m_SceenOn)
+                    if (!m_ScreenOn)
                     {
                         CallHomePage();
                         return;
@@ -1071,10 +1066,10 @@ namespace DALIDocViewer
                     if (m_PageHome.ScreenTimeout > 0)
                     {
 
-                        if (tsElapsed.TotalMinutes > m_PageHome.ScreenTimeout && m_SceenOn)
+                        if (tsElapsed.TotalMinutes > m_PageHome.ScreenTimeout && m_ScreenOn)
                         {
                             AdvLibSetScreenOff();
-                            m_SceenOn = false;
+                            m_ScreenOn = false;
                         }
                     }
 
@@ -1094,9 +1089,9 @@ namespace DALIDocViewer
 					// Key 7 quits only if ExitFile.txt exists. The file is deleted so the next
 					// start does not quit at once, and the exit itself happens on the following
 					// tick. Key 7's configured action still fires on this tick.
-					if( File.Exists(m_FileExists))
+					if( File.Exists(m_ExitFile))
 					{
-						File.Delete(m_FileExists);
+						File.Delete(m_ExitFile);
 						m_Exit=true;
 					}
 				}
@@ -1125,7 +1120,7 @@ namespace DALIDocViewer
             {
                 // The screen is marked on before switching page, so the idle check restarts from
                 // the on state.
-                m_SceenOn = true;
+                m_ScreenOn = true;
                 AdvLibSetScreenOn();
                 SetCurrentPage(0);
                 m_ButtonStatus = 0;
