@@ -183,20 +183,20 @@ Public Class OPCSupport
         Try
             dr = RetrieveList(strSQL)
             Do While dr.Read
-                Dim LF As New EMTemplates
-                LF.ID = dr.GetInt32(0)
-                If Not dr.IsDBNull(1) Then LF.Name = dr.GetString(1)
-                If Not dr.IsDBNull(2) Then LF.Description = dr.GetString(2)
-                If Not dr.IsDBNull(3) Then LF.Filter1 = dr.GetString(3)
-                If Not dr.IsDBNull(4) Then LF.Filter2 = dr.GetString(4)
-                If Not dr.IsDBNull(5) Then LF.Filter3 = dr.GetString(5)
-                If Not dr.IsDBNull(9) Then LF.Path = dr.GetString(9)
-                If Not dr.IsDBNull(10) Then LF.Section = dr.GetString(10)
+                Dim template As New EMTemplates
+                template.ID = dr.GetInt32(0)
+                If Not dr.IsDBNull(1) Then template.Name = dr.GetString(1)
+                If Not dr.IsDBNull(2) Then template.Description = dr.GetString(2)
+                If Not dr.IsDBNull(3) Then template.Filter1 = dr.GetString(3)
+                If Not dr.IsDBNull(4) Then template.Filter2 = dr.GetString(4)
+                If Not dr.IsDBNull(5) Then template.Filter3 = dr.GetString(5)
+                If Not dr.IsDBNull(9) Then template.Path = dr.GetString(9)
+                If Not dr.IsDBNull(10) Then template.Section = dr.GetString(10)
                 ' A null RunOptions throws here. The Catch then returns only the templates read so
                 ' far.
-                LF.RunOptions = dr.GetInt16(11)
+                template.RunOptions = dr.GetInt16(11)
 
-                alList.Add(LF)
+                alList.Add(template)
             Loop
             dr.Close()
         Catch ex As Exception
@@ -262,34 +262,34 @@ Public Class OPCSupport
 
         strSQL = "SELECT * FROM TEMPLATES WHERE ID = " + ID.ToString
 
-        Dim LF As New EMTemplates
+        Dim template As New EMTemplates
         Try
             dr = RetrieveList(strSQL)
             If dr.Read Then
-                LF.ID = dr.GetInt32(0)
-                If Not dr.IsDBNull(1) Then LF.Name = dr.GetString(1)
-                If Not dr.IsDBNull(2) Then LF.Description = dr.GetString(2)
-                If Not dr.IsDBNull(3) Then LF.Filter1 = dr.GetString(3) Else LF.Filter1 = String.Empty
-                If Not dr.IsDBNull(4) Then LF.Filter2 = dr.GetString(4) Else LF.Filter2 = String.Empty
-                If Not dr.IsDBNull(5) Then LF.Filter3 = dr.GetString(5) Else LF.Filter3 = String.Empty
+                template.ID = dr.GetInt32(0)
+                If Not dr.IsDBNull(1) Then template.Name = dr.GetString(1)
+                If Not dr.IsDBNull(2) Then template.Description = dr.GetString(2)
+                If Not dr.IsDBNull(3) Then template.Filter1 = dr.GetString(3) Else template.Filter1 = String.Empty
+                If Not dr.IsDBNull(4) Then template.Filter2 = dr.GetString(4) Else template.Filter2 = String.Empty
+                If Not dr.IsDBNull(5) Then template.Filter3 = dr.GetString(5) Else template.Filter3 = String.Empty
                 ' Level, StartID and EndID must be non-null byte columns. If any is null, the
                 ' Catch returns a partly filled object.
-                LF.Level = dr.GetByte(6)
-                LF.StartID = dr.GetByte(7)
-                LF.EndID = dr.GetByte(8)
-                If Not dr.IsDBNull(9) Then LF.Path = dr.GetString(9)
-                If Not dr.IsDBNull(10) Then LF.Section = dr.GetString(10)
-                LF.RunOptions = dr.GetInt16(11)
-                LF.FilterOptions = dr.GetInt16(12)
-                LF.SiteCode = dr.GetInt32(13)
-                LF.TestDuration = dr.GetInt32(14)
-                alList.Add(LF)
+                template.Level = dr.GetByte(6)
+                template.StartID = dr.GetByte(7)
+                template.EndID = dr.GetByte(8)
+                If Not dr.IsDBNull(9) Then template.Path = dr.GetString(9)
+                If Not dr.IsDBNull(10) Then template.Section = dr.GetString(10)
+                template.RunOptions = dr.GetInt16(11)
+                template.FilterOptions = dr.GetInt16(12)
+                template.SiteCode = dr.GetInt32(13)
+                template.TestDuration = dr.GetInt32(14)
+                alList.Add(template)
             End If
             dr.Close()
         Catch ex As Exception
             If Not IsNothing(dr) Then dr.Close()
         End Try
-        GetTemplate = LF
+        GetTemplate = template
 
     End Function
 
@@ -309,15 +309,15 @@ Public Class OPCSupport
         Try
             dr = RetrieveList(strSQL)
             Do While dr.Read
-                Dim LF As New EMTests
-                LF.ID = dr.GetInt32(0)
-                LF.TemplateID = dr.GetInt32(1)
-                LF.TestDate = dr.GetDateTime(2)
-                If Not dr.IsDBNull(3) Then LF.Name = dr.GetString(3)
-                If Not dr.IsDBNull(4) Then LF.Notes = dr.GetString(4)
-                LF.RunOptions = dr.GetInt16(5)
+                Dim test As New EMTests
+                test.ID = dr.GetInt32(0)
+                test.TemplateID = dr.GetInt32(1)
+                test.TestDate = dr.GetDateTime(2)
+                If Not dr.IsDBNull(3) Then test.Name = dr.GetString(3)
+                If Not dr.IsDBNull(4) Then test.Notes = dr.GetString(4)
+                test.RunOptions = dr.GetInt16(5)
 
-                alList.Add(LF)
+                alList.Add(test)
             Loop
             dr.Close()
         Catch ex As Exception
@@ -333,7 +333,7 @@ Public Class OPCSupport
         Dim alList As New ArrayList
         Dim dr As OleDb.OleDbDataReader = Nothing
         Dim strSQL As String
-        Dim LF As EMTests = Nothing
+        Dim test As EMTests = Nothing
 
         strSQL = "SELECT Tests.*, Templates.RunOptions FROM Tests, Templates " + _
                     "WHERE Templates.ID= Tests.TemplateID AND Tests.ID = " + ID.ToString
@@ -341,20 +341,20 @@ Public Class OPCSupport
         Try
             dr = RetrieveList(strSQL)
             If dr.Read() Then
-                LF = New EMTests
-                LF.ID = dr.GetInt32(0)
-                LF.TemplateID = dr.GetInt32(1)
-                LF.TestDate = dr.GetDateTime(2)
-                If Not dr.IsDBNull(3) Then LF.Name = dr.GetString(3)
-                If Not dr.IsDBNull(4) Then LF.Notes = dr.GetString(4)
-                LF.RunOptions = dr.GetInt16(5)
+                test = New EMTests
+                test.ID = dr.GetInt32(0)
+                test.TemplateID = dr.GetInt32(1)
+                test.TestDate = dr.GetDateTime(2)
+                If Not dr.IsDBNull(3) Then test.Name = dr.GetString(3)
+                If Not dr.IsDBNull(4) Then test.Notes = dr.GetString(4)
+                test.RunOptions = dr.GetInt16(5)
             End If
             dr.Close()
         Catch ex As Exception
             If Not IsNothing(dr) Then dr.Close()
         End Try
 
-        GetTest = LF
+        GetTest = test
     End Function
 
 
@@ -362,7 +362,7 @@ Public Class OPCSupport
         Dim alList As New ArrayList
         Dim dr As OleDb.OleDbDataReader = Nothing
         Dim strSQL As String
-        Dim LF As EMTests = Nothing
+        Dim test As EMTests = Nothing
 
         ' TOP 1 with ORDER BY ID DESC picks the most recently added test whose name starts with
         ' sName.
@@ -380,20 +380,20 @@ Public Class OPCSupport
             End If
 
             If dr.Read() Then
-                LF = New EMTests
-                LF.ID = dr.GetInt32(0)
-                LF.TemplateID = dr.GetInt32(1)
-                LF.TestDate = dr.GetDateTime(2)
-                If Not dr.IsDBNull(3) Then LF.Name = dr.GetString(3)
-                If Not dr.IsDBNull(4) Then LF.Notes = dr.GetString(4)
-                LF.RunOptions = dr.GetInt16(5)
+                test = New EMTests
+                test.ID = dr.GetInt32(0)
+                test.TemplateID = dr.GetInt32(1)
+                test.TestDate = dr.GetDateTime(2)
+                If Not dr.IsDBNull(3) Then test.Name = dr.GetString(3)
+                If Not dr.IsDBNull(4) Then test.Notes = dr.GetString(4)
+                test.RunOptions = dr.GetInt16(5)
             End If
             dr.Close()
         Catch ex As Exception
             If Not IsNothing(dr) Then dr.Close()
         End Try
 
-        GetTest = LF
+        GetTest = test
     End Function
 
     Public Function ListResults(ByVal ID As Int32) As ArrayList
@@ -406,27 +406,27 @@ Public Class OPCSupport
         Try
             dr = RetrieveList(strSQL)
             Do While dr.Read
-                Dim LF As New EMRecords
-                LF.ID = dr.GetInt32(0)
-                LF.TestID = dr.GetInt32(1)
-                If Not dr.IsDBNull(2) Then LF.Source = dr.GetString(2)
-                If Not dr.IsDBNull(3) Then LF.IP = dr.GetString(3)
-                If Not dr.IsDBNull(4) Then LF.PanelID = dr.GetInt32(4)
-                If Not dr.IsDBNull(5) Then LF.DaliLoop = dr.GetString(5)
-                If Not dr.IsDBNull(6) Then LF.Code = dr.GetString(6)
-                If Not dr.IsDBNull(7) Then LF.DeviceType = dr.GetString(7)
-                If Not dr.IsDBNull(8) Then LF.Description = dr.GetString(8)
-                If Not dr.IsDBNull(9) Then LF.Location = dr.GetString(9)
-                If Not dr.IsDBNull(10) Then LF.Status = dr.GetString(10)
-                If Not dr.IsDBNull(11) Then LF.StatusTime = dr.GetString(11)
-                If Not dr.IsDBNull(13) Then LF.Result = dr.GetString(13)
+                Dim record As New EMRecords
+                record.ID = dr.GetInt32(0)
+                record.TestID = dr.GetInt32(1)
+                If Not dr.IsDBNull(2) Then record.Source = dr.GetString(2)
+                If Not dr.IsDBNull(3) Then record.IP = dr.GetString(3)
+                If Not dr.IsDBNull(4) Then record.PanelID = dr.GetInt32(4)
+                If Not dr.IsDBNull(5) Then record.DaliLoop = dr.GetString(5)
+                If Not dr.IsDBNull(6) Then record.Code = dr.GetString(6)
+                If Not dr.IsDBNull(7) Then record.DeviceType = dr.GetString(7)
+                If Not dr.IsDBNull(8) Then record.Description = dr.GetString(8)
+                If Not dr.IsDBNull(9) Then record.Location = dr.GetString(9)
+                If Not dr.IsDBNull(10) Then record.Status = dr.GetString(10)
+                If Not dr.IsDBNull(11) Then record.StatusTime = dr.GetString(11)
+                If Not dr.IsDBNull(13) Then record.Result = dr.GetString(13)
                 ' Level and SiteCode must be non-null. A null value in either ends the loop, and
                 ' the rows read so far are returned.
-                LF.Level = dr.GetInt32(14)
-                LF.SiteCode = dr.GetInt32(15)
-                If Not dr.IsDBNull(16) Then LF.DB = dr.GetString(16)
+                record.Level = dr.GetInt32(14)
+                record.SiteCode = dr.GetInt32(15)
+                If Not dr.IsDBNull(16) Then record.DB = dr.GetString(16)
 
-                alList.Add(LF)
+                alList.Add(record)
             Loop
             dr.Close()
         Catch ex As Exception
