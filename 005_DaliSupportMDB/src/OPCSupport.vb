@@ -256,7 +256,6 @@ Public Class OPCSupport
     ''' rather than Nothing.
     ''' </summary>
     Public Function GetTemplate(ByVal ID As Int32) As EMTemplates
-        Dim alList As New ArrayList
         Dim dr As OleDb.OleDbDataReader = Nothing
         Dim strSQL As String
 
@@ -283,7 +282,6 @@ Public Class OPCSupport
                 template.FilterOptions = dr.GetInt16(12)
                 template.SiteCode = dr.GetInt32(13)
                 template.TestDuration = dr.GetInt32(14)
-                alList.Add(template)
             End If
             dr.Close()
         Catch ex As Exception
@@ -330,7 +328,6 @@ Public Class OPCSupport
     ''' Returns Nothing when no test matches or the query fails.
     ''' </summary>
     Public Function GetTest(ByVal ID As Int32) As EMTests
-        Dim alList As New ArrayList
         Dim dr As OleDb.OleDbDataReader = Nothing
         Dim strSQL As String
         Dim test As EMTests = Nothing
@@ -359,7 +356,6 @@ Public Class OPCSupport
 
 
     Public Function GetTest(ByVal ID As Int32, ByVal sName As String) As EMTests
-        Dim alList As New ArrayList
         Dim dr As OleDb.OleDbDataReader = Nothing
         Dim strSQL As String
         Dim test As EMTests = Nothing

@@ -309,7 +309,6 @@ Public Class OPCSupport
     Public Function GetTemplate(ByVal ID As Integer) As EMTemplates
         Dim results As OleDbDataReader = Nothing
         Dim SQLString As String
-        Dim Templates As New ArrayList
 
 
         SQLString = "SELECT * FROM TEMPLATES WHERE ID = " & ID.ToString
@@ -355,7 +354,6 @@ Public Class OPCSupport
                 template.FilterOptions = results.GetInt16(12)
                 template.SiteCode = results.GetInt32(13)
                 template.TestDuration = results.GetInt32(14)
-                Templates.Add(template)
             End If
             results.Close()
         Catch ex As Exception
@@ -416,7 +414,6 @@ Public Class OPCSupport
     End Function
 
     Public Function GetTest(ByVal ID As Integer) As EMTests
-        Dim Tests As New ArrayList
         Dim results As OleDbDataReader = Nothing
         Dim SQLString As String
         ' Stays Nothing when the ID has no test or its template row is missing, because of the
