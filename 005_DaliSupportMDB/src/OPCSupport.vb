@@ -37,10 +37,7 @@ Public Class OPCSupport
     Public Function RetrieveList(ByVal strSQL As String) As OleDb.OleDbDataReader
         Try
             Dim cmd As New System.Data.OleDb.OleDbCommand(strSQL, cnSQL)
-            Dim dr As OleDb.OleDbDataReader
-            dr = cmd.ExecuteReader 'Err Catch
-
-            Return dr
+            Return cmd.ExecuteReader 'Err Catch
 
         Catch ex As System.Data.OleDb.OleDbException
 

@@ -47,8 +47,7 @@ Public Class OPCSupport
     Public Function RetrieveList(ByVal strSQL As String) As OleDbDataReader
         Try
             Dim command As New OleDbCommand(strSQL, cnSQL)
-            Dim results As OleDbDataReader = command.ExecuteReader()
-            Return results
+            Return command.ExecuteReader()
         Catch E As OleDbException
             Throw
         Catch ex As Exception
