@@ -17,10 +17,10 @@ Public Class OPCSupport
     ''' </summary>
     Public Sub Open(ByVal dbName As String)
 
-        Dim MSDE_CONNECTION_STRING As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbName & ";User Id=admin;Password=;"
+        Dim strconnection As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbName & ";User Id=admin;Password=;"
 
         Try
-            cnSQL = New OleDbConnection(MSDE_CONNECTION_STRING)
+            cnSQL = New OleDbConnection(strconnection)
             cnSQL.Open()
             Console.WriteLine("Good " & dbName)
         Catch e As Exception
