@@ -37,7 +37,7 @@ Public Class OPCSupport
             cnSQL.Close()
             cnSQL.Dispose()
 
-        Catch error_ As Exception
+        Catch ex As Exception
         End Try
     End Sub 'Close
 
@@ -68,8 +68,8 @@ Public Class OPCSupport
             command.Dispose()
         Catch E As OleDbException
             MsgBox(E.Message(), MsgBoxStyle.Critical, "Reporter error")
-        Catch ex1 As Exception
-            MsgBox(ex1.Message(), MsgBoxStyle.Critical, "Reporter error")
+        Catch ex As Exception
+            MsgBox(ex.Message(), MsgBoxStyle.Critical, "Reporter error")
         End Try
     End Sub
 
@@ -131,7 +131,7 @@ Public Class OPCSupport
                 fRes = True
             End If
             results.Close()
-        Catch ex2 As Exception
+        Catch ex As Exception
             If Not IsNothing(results) Then
                 results.Close()
             End If
@@ -178,7 +178,7 @@ Public Class OPCSupport
             ' Try.
             Try
                 results.Close()
-            Catch ex3 As Exception
+            Catch ex1 As Exception
             End Try
             Panel = 0
         End Try
