@@ -17,10 +17,10 @@ Public Class OPCSupport
     ''' </summary>
     Public Sub Open(ByVal dbName As String)
 
-        Dim MSDE_CONNECTION_STRING As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbName & ";User Id=admin;Password=;"
+        Dim strconnection As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbName & ";User Id=admin;Password=;"
 
         Try
-            cnSQL = New OleDbConnection(MSDE_CONNECTION_STRING)
+            cnSQL = New OleDbConnection(strconnection)
             cnSQL.Open()
             Console.WriteLine("Good " & dbName)
         Catch e As Exception
@@ -37,7 +37,7 @@ Public Class OPCSupport
             cnSQL.Close()
             cnSQL.Dispose()
 
-        Catch error_ As Exception
+        Catch ex As Exception
         End Try
     End Sub 'Close
 
@@ -47,8 +47,7 @@ Public Class OPCSupport
     Public Function RetrieveList(ByVal strSQL As String) As OleDbDataReader
         Try
             Dim command As New OleDbCommand(strSQL, cnSQL)
-            Dim results As OleDbDataReader = command.ExecuteReader()
-            Return results
+            Return command.ExecuteReader()
         Catch E As OleDbException
             Throw
         Catch ex As Exception
@@ -69,8 +68,8 @@ Public Class OPCSupport
             command.Dispose()
         Catch E As OleDbException
             MsgBox(E.Message(), MsgBoxStyle.Critical, "Reporter error")
-        Catch ex1 As Exception
-            MsgBox(ex1.Message(), MsgBoxStyle.Critical, "Reporter error")
+        Catch ex As Exception
+            MsgBox(ex.Message(), MsgBoxStyle.Critical, "Reporter error")
         End Try
     End Sub
 
@@ -132,7 +131,7 @@ Public Class OPCSupport
                 fRes = True
             End If
             results.Close()
-        Catch ex2 As Exception
+        Catch ex As Exception
             If Not IsNothing(results) Then
                 results.Close()
             End If
@@ -179,7 +178,7 @@ Public Class OPCSupport
             ' Try.
             Try
                 results.Close()
-            Catch ex3 As Exception
+            Catch ex1 As Exception
             End Try
             Panel = 0
         End Try
@@ -309,7 +308,6 @@ Public Class OPCSupport
     Public Function GetTemplate(ByVal ID As Integer) As EMTemplates
         Dim results As OleDbDataReader = Nothing
         Dim SQLString As String
-        Dim Templates As New ArrayList
 
 
         SQLString = "SELECT * FROM TEMPLATES WHERE ID = " & ID.ToString
@@ -355,7 +353,6 @@ Public Class OPCSupport
                 template.FilterOptions = results.GetInt16(12)
                 template.SiteCode = results.GetInt32(13)
                 template.TestDuration = results.GetInt32(14)
-                Templates.Add(template)
             End If
             results.Close()
         Catch ex As Exception
@@ -416,7 +413,6 @@ Public Class OPCSupport
     End Function
 
     Public Function GetTest(ByVal ID As Integer) As EMTests
-        Dim Tests As New ArrayList
         Dim results As OleDbDataReader = Nothing
         Dim SQLString As String
         ' Stays Nothing when the ID has no test or its template row is missing, because of the
