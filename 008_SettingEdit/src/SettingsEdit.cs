@@ -160,7 +160,7 @@ namespace SettingEdit
                     if (oRoot == null || oRoot.GetIndex() < 0) {
                         return;
                     }
-                    cboFlags.SelectedIndex = (int)oRoot.GetIndex();
+                    cboFlags.SelectedIndex = oRoot.GetIndex();
                     int nCommand = oRoot.SetValue(Byte.Parse(sData.Substring(17, 2), System.Globalization.NumberStyles.HexNumber));
                     
                     // Index 1 is the "81:ARC" item. It matches the 129 test in Extract, so
@@ -193,7 +193,7 @@ namespace SettingEdit
                     if (oRoot == null || oRoot.GetIndex() < 0) {
                         return;
                     }
-                    cboFlags.SelectedIndex = (int)oRoot.GetIndex();
+                    cboFlags.SelectedIndex = oRoot.GetIndex();
                     int nCommand = oRoot.SetValue(Byte.Parse(sData.Substring(8, 2), System.Globalization.NumberStyles.HexNumber));
                     cboCommands.SelectedIndex = nCommand;
                 }
