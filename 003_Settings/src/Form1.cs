@@ -118,17 +118,15 @@ namespace Settings
 			private void cmdEdit_Click(object sender, EventArgs e)
 			{
 				dlgEdit Edit = new dlgEdit();
-				string File = "display.xml";
 				// The pattern is restored on every click, so the dialog does not start from the
 				// file picked last time.
 				this.dlgOpen.FileName = "Display*.xml";
 				// On Cancel the editor is never primed or shown.
 				if(this.dlgOpen.ShowDialog() == DialogResult.OK)
 				{
-					File = this.dlgOpen.FileName;
 					// Prime runs before ShowDialog. The dialog is modal, so this handler returns
 					// only after the editor closes.
-					Edit.Prime(File);
+					Edit.Prime(this.dlgOpen.FileName);
 					Edit.ShowDialog();
 				}
 				Edit.Dispose();
