@@ -18,7 +18,7 @@ namespace BMDALI_Manager
         /// <summary>
         /// Same port as GroupPort, because devices reply to the port the search was sent to.
         /// </summary>
-        private IPEndPoint listenerIP = new IPEndPoint(IPAddress.Any,1235);
+        private IPEndPoint listenerIP = new IPEndPoint(IPAddress.Any,GroupPort);
 
 	    /// <summary>
 	    /// Column positions in lvModules. ParseWhoAreYou adds sub-items in this order, and
