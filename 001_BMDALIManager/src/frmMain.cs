@@ -2230,29 +2230,29 @@ namespace BMDALI_Manager
 
 			try
 			{
-				txtType.Text = lvModules.FocusedItem.SubItems[0].Text;
-				txtMAC.Text = lvModules.FocusedItem.SubItems[3].Text;
-				txtIP1.Text = lvModules.FocusedItem.SubItems[4].Text.Substring(0,3);
-				txtIP2.Text = lvModules.FocusedItem.SubItems[4].Text.Substring(4,3);
-				txtIP3.Text = lvModules.FocusedItem.SubItems[4].Text.Substring(8,3);
-				txtIP4.Text = lvModules.FocusedItem.SubItems[4].Text.Substring(12,3);
-				txtMask1.Text = lvModules.FocusedItem.SubItems[5].Text.Substring(0,3);
-				txtMask2.Text = lvModules.FocusedItem.SubItems[5].Text.Substring(4,3);
-				txtMask3.Text = lvModules.FocusedItem.SubItems[5].Text.Substring(8,3);
-				txtMask4.Text = lvModules.FocusedItem.SubItems[5].Text.Substring(12,3);
-				txtPort.Text = lvModules.FocusedItem.SubItems[6].Text;
-				txtSiteCode.Text = lvModules.FocusedItem.SubItems[7].Text;
-				txtPanelID.Text = lvModules.FocusedItem.SubItems[8].Text;
-				txtDescription.Text = lvModules.FocusedItem.SubItems[9].Text;
-				txtLocation.Text = lvModules.FocusedItem.SubItems[10].Text;
+				txtType.Text = lvModules.FocusedItem.SubItems[VIEW_MODEL].Text;
+				txtMAC.Text = lvModules.FocusedItem.SubItems[VIEW_MAC].Text;
+				txtIP1.Text = lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(0,3);
+				txtIP2.Text = lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(4,3);
+				txtIP3.Text = lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(8,3);
+				txtIP4.Text = lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(12,3);
+				txtMask1.Text = lvModules.FocusedItem.SubItems[VIEW_MASK].Text.Substring(0,3);
+				txtMask2.Text = lvModules.FocusedItem.SubItems[VIEW_MASK].Text.Substring(4,3);
+				txtMask3.Text = lvModules.FocusedItem.SubItems[VIEW_MASK].Text.Substring(8,3);
+				txtMask4.Text = lvModules.FocusedItem.SubItems[VIEW_MASK].Text.Substring(12,3);
+				txtPort.Text = lvModules.FocusedItem.SubItems[VIEW_PORT].Text;
+				txtSiteCode.Text = lvModules.FocusedItem.SubItems[VIEW_SITECODE].Text;
+				txtPanelID.Text = lvModules.FocusedItem.SubItems[VIEW_PANEL].Text;
+				txtDescription.Text = lvModules.FocusedItem.SubItems[VIEW_DESCRIPTION].Text;
+				txtLocation.Text = lvModules.FocusedItem.SubItems[VIEW_LOCATION].Text;
 				// Level text lies between -20 and 234, inside nudLevel's range, so setting Value
 				// does not throw for rows from ParseWhoAreYou.
-				nudLevel.Value = Convert.ToInt16( lvModules.FocusedItem.SubItems[11].Text);
-				txtLoopA.Text = lvModules.FocusedItem.SubItems[12].Text;
-				txtLoopB.Text = lvModules.FocusedItem.SubItems[13].Text;
+				nudLevel.Value = Convert.ToInt16( lvModules.FocusedItem.SubItems[VIEW_LEVEL].Text);
+				txtLoopA.Text = lvModules.FocusedItem.SubItems[VIEW_LOOPA].Text;
+				txtLoopB.Text = lvModules.FocusedItem.SubItems[VIEW_LOOPB].Text;
                 // Bit 0x02 is Run and bit 0x04 is trace on. UpdateDetails writes the same bits
                 // back.
-                Byte iMode = byte.Parse(lvModules.FocusedItem.SubItems[15].Text, System.Globalization.NumberStyles.HexNumber);
+                Byte iMode = byte.Parse(lvModules.FocusedItem.SubItems[VIEW_STATUS].Text, System.Globalization.NumberStyles.HexNumber);
                 if ((iMode & 0x02) == 0x02)
                 {
                     optRun.Checked = true;
@@ -2270,14 +2270,14 @@ namespace BMDALI_Manager
                     cboTrace.SelectedIndex = 0;
                 }
 
-                txtGateway1.Text = lvModules.FocusedItem.SubItems[16].Text.Substring(0,3);
-				txtGateway2.Text = lvModules.FocusedItem.SubItems[16].Text.Substring(4,3);
-				txtGateway3.Text = lvModules.FocusedItem.SubItems[16].Text.Substring(8,3);
-				txtGateway4.Text = lvModules.FocusedItem.SubItems[16].Text.Substring(12,3);
+                txtGateway1.Text = lvModules.FocusedItem.SubItems[VIEW_GATEWAY].Text.Substring(0,3);
+				txtGateway2.Text = lvModules.FocusedItem.SubItems[VIEW_GATEWAY].Text.Substring(4,3);
+				txtGateway3.Text = lvModules.FocusedItem.SubItems[VIEW_GATEWAY].Text.Substring(8,3);
+				txtGateway4.Text = lvModules.FocusedItem.SubItems[VIEW_GATEWAY].Text.Substring(12,3);
                 // Bits of the UDP control byte: 0x09 selects the status broadcast, 0x02 is profile
                 // refresh, 0x04 is NV refresh, 0x10 is power restore and 0x60 is the selector
                 // default. UpdateDetails packs the same bits, so the two must change together.
-                iMode = byte.Parse(lvModules.FocusedItem.SubItems[17].Text, System.Globalization.NumberStyles.HexNumber);
+                iMode = byte.Parse(lvModules.FocusedItem.SubItems[VIEW_UDP].Text, System.Globalization.NumberStyles.HexNumber);
                 byte uTargetDMS = (byte)(iMode & 0x09);
                 // In the 0x09 field, 0 means DMS OFF and 0x01 means DMS ON. Any other value, 0x08
                 // or 0x09, shows as DMS REPEAT.
@@ -2332,7 +2332,7 @@ namespace BMDALI_Manager
                     cboSelectorDefault.SelectedIndex = 2;
                 }
 
-                Byte uDelay = byte.Parse(lvModules.FocusedItem.SubItems[18].Text, System.Globalization.NumberStyles.HexNumber);
+                Byte uDelay = byte.Parse(lvModules.FocusedItem.SubItems[VIEW_DELAY].Text, System.Globalization.NumberStyles.HexNumber);
 
                 // numDelay's minimum is 10, so a smaller value would throw. It is replaced with 50
                 // instead.
@@ -2346,12 +2346,12 @@ namespace BMDALI_Manager
                 }
 
                 // ECD Target
-                this.txtDataAddress1.Text = lvModules.FocusedItem.SubItems[19].Text.Substring(0, 3);
-                this.txtDataAddress2.Text = lvModules.FocusedItem.SubItems[19].Text.Substring(4, 3);
-                this.txtDataAddress3.Text = lvModules.FocusedItem.SubItems[19].Text.Substring(8, 3);
-                this.txtDataAddress4.Text = lvModules.FocusedItem.SubItems[19].Text.Substring(12, 3);
+                this.txtDataAddress1.Text = lvModules.FocusedItem.SubItems[VIEW_DATA_TARGET].Text.Substring(0, 3);
+                this.txtDataAddress2.Text = lvModules.FocusedItem.SubItems[VIEW_DATA_TARGET].Text.Substring(4, 3);
+                this.txtDataAddress3.Text = lvModules.FocusedItem.SubItems[VIEW_DATA_TARGET].Text.Substring(8, 3);
+                this.txtDataAddress4.Text = lvModules.FocusedItem.SubItems[VIEW_DATA_TARGET].Text.Substring(12, 3);
 
-                Byte uNVDelay = byte.Parse(lvModules.FocusedItem.SubItems[20].Text, System.Globalization.NumberStyles.HexNumber);
+                Byte uNVDelay = byte.Parse(lvModules.FocusedItem.SubItems[VIEW_NVDELAY].Text, System.Globalization.NumberStyles.HexNumber);
 
                 // numNVDelay also has a minimum of 10, so a smaller value is replaced with 10, its
                 // default.
@@ -2546,16 +2546,16 @@ namespace BMDALI_Manager
 				string sURL;
 				byte b;
 
-				b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(0,3));
+				b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(0,3));
 				sURL = "http://" + b.ToString("0");
 
-				b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(4,3));
+				b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(4,3));
 				sURL = sURL + "." + b.ToString("0");
 
-				b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(8,3));
+				b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(8,3));
 				sURL = sURL + "." + b.ToString("0");
 
-				b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(12,3));
+				b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(12,3));
 				sURL = sURL + "." + b.ToString("0");
 
 				if (Environment.OSVersion.Platform == PlatformID.Unix)
@@ -2574,16 +2574,16 @@ namespace BMDALI_Manager
             {
 
 
-                b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(0, 3));
+                b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(0, 3));
                 sURL = "ftp://" + b.ToString("0");
 
-                b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(4, 3));
+                b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(4, 3));
                 sURL = sURL + "." + b.ToString("0");
 
-                b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(8, 3));
+                b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(8, 3));
                 sURL = sURL + "." + b.ToString("0");
 
-                b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(12, 3));
+                b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(12, 3));
                 sURL = sURL + "." + b.ToString("0");
                 sURL = sURL + "/Flash%20Storage/";
                 if (Environment.OSVersion.Platform == PlatformID.Unix)
@@ -2652,7 +2652,7 @@ namespace BMDALI_Manager
 
             // The panel type is read from the description column, index 9. A description of
             // exactly "DC230" opens FTP instead of the monitor.
-            sPanelType = lvModules.FocusedItem.SubItems[9].Text.Trim();
+            sPanelType = lvModules.FocusedItem.SubItems[VIEW_DESCRIPTION].Text.Trim();
 
             // DC230 controllers are opened over FTP
 
@@ -2665,7 +2665,7 @@ namespace BMDALI_Manager
 
                 // The database name is the description plus the panel ID, for example
                 // "Lobby_12.mdb". A row with a non-numeric ID throws here.
-                int iPanelID = Convert.ToInt32(lvModules.FocusedItem.SubItems[8].Text);
+                int iPanelID = Convert.ToInt32(lvModules.FocusedItem.SubItems[VIEW_PANEL].Text);
                 DbName = sPanelType + "_" + iPanelID.ToString() + ".mdb";
 
                 LaunchDALI(DbName);
@@ -2675,7 +2675,7 @@ namespace BMDALI_Manager
         {
             try
             {
-                string sVer = lvModules.FocusedItem.SubItems[0].Text;
+                string sVer = lvModules.FocusedItem.SubItems[VIEW_MODEL].Text;
             }
             catch {}
 
