@@ -2338,7 +2338,7 @@ namespace BMDALI_Manager
                 // instead.
                 if (uDelay >= 10)
                 {
-                    numDelay.Value = (decimal)uDelay;
+                    numDelay.Value = uDelay;
                 }
                 else
                 {
@@ -2357,7 +2357,7 @@ namespace BMDALI_Manager
                 // default.
                 if (uNVDelay >= 10)
                 {
-                    numNVDelay.Value = (decimal)uNVDelay;
+                    numNVDelay.Value = uNVDelay;
                 }
                 else
                 {
