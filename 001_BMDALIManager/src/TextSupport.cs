@@ -41,9 +41,7 @@ namespace BMDALI_Manager
 
         public static string MakeIPString(string txtIp1, string txtIp2, string txtIp3,string txtIp4)
         {
-            string retStr;
-            retStr = MakeIpSegment(txtIp1) + "." + MakeIpSegment(txtIp2) + "." + MakeIpSegment(txtIp3) + "." + MakeIpSegment(txtIp4);
-            return retStr;
+            return MakeIpSegment(txtIp1) + "." + MakeIpSegment(txtIp2) + "." + MakeIpSegment(txtIp3) + "." + MakeIpSegment(txtIp4);
         }
 
         public static string MakeIpSegment(string txtIp)

@@ -2504,9 +2504,7 @@ namespace BMDALI_Manager
         private string MakeIP()
         {
 
-            string SegPaddedIP;
-            SegPaddedIP = TextSupport.MakeIPString(this.txtIP1.Text, this.txtIP2.Text, this.txtIP3.Text, this.txtIP4.Text);
-            return SegPaddedIP;
+            return TextSupport.MakeIPString(this.txtIP1.Text, this.txtIP2.Text, this.txtIP3.Text, this.txtIP4.Text);
         }
 
 		private void Launch(string AppName)
