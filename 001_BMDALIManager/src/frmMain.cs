@@ -2376,8 +2376,6 @@ namespace BMDALI_Manager
 
 		private void UpdateDetails()
 		{
-            BMDALI_Manager.Properties.Settings AppSettings = new BMDALI_Manager.Properties.Settings();
-			
             string sMsg, sData;
 			byte iStatus;
             byte iECDDelay, uNVDelay;
