@@ -2752,11 +2752,7 @@ namespace BMDALI_Manager
 
 		private void toolBar_ButtonClick(object sender, System.Windows.Forms.ToolBarButtonClickEventArgs e)
 		{
-			System.Windows.Forms.ToolBarButton TheButton;
-
-			TheButton = e.Button ;
-			
-			switch (toolBar.Buttons.IndexOf(TheButton))
+			switch (toolBar.Buttons.IndexOf(e.Button))
 			{
 
 				case 0:		// Search Network
