@@ -2865,9 +2865,6 @@ namespace BMDALI_Manager
             }
 			if (dlg.ShowDialog() == DialogResult.OK)
 			{
-				int iLevel;
-				iLevel =  dlg.m_Level;
-
 				ClearDetails();
 
                 lvModules.Items.Clear();
@@ -2875,7 +2872,7 @@ namespace BMDALI_Manager
                 this.StartListener();
 
                 // Level goes in as two hex digits. Example: level 12 gives "$000502004000C00*".
-                sMsg = "$00050200400" + iLevel.ToString("X2") + "00*";
+                sMsg = "$00050200400" + dlg.m_Level.ToString("X2") + "00*";
                 Send(sMsg);
 			}
 		}
