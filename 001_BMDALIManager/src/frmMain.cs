@@ -1811,7 +1811,7 @@ namespace BMDALI_Manager
 
             // Extended info
 
-            string sLocation, sSiteCode, sLoopAHead, sLoopsBHead;
+            string sLocation, sSiteCode, sLoopAHead, sLoopBHead;
 
             int iLoopAStatus, iModeTrace, iVersion, iLevel;
             int iTrace = 0;
@@ -1906,11 +1906,11 @@ namespace BMDALI_Manager
 
             try
             {
-                sLoopsBHead = Msg.Substring(iPtr, 10);
+                sLoopBHead = Msg.Substring(iPtr, 10);
             }
             catch
             {
-                sLoopsBHead = "Loop B";
+                sLoopBHead = "Loop B";
             }
             iPtr += 10;
 
@@ -2096,7 +2096,7 @@ namespace BMDALI_Manager
 
             // Loop B
 
-            item.SubItems.Add(sLoopsBHead.Trim());
+            item.SubItems.Add(sLoopBHead.Trim());
 
 
             // Trace
