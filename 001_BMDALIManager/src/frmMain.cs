@@ -1814,7 +1814,7 @@ namespace BMDALI_Manager
             string sLocation, sSiteCode, sLoopAHead, sLoopBHead;
 
             int iLoopAStatus, iModeTrace, iVersion, iLevel;
-            int iTrace = 0;
+            int iUDPControl = 0;
 
             byte iECDDelay = 50;
             byte iNVDelay = 10;
@@ -1974,7 +1974,7 @@ namespace BMDALI_Manager
                     iPtr = iPtr + 2;
 
                     // UDP control byte
-                    iTrace = int.Parse(Msg.Substring(iPtr, 2), System.Globalization.NumberStyles.HexNumber);
+                    iUDPControl = int.Parse(Msg.Substring(iPtr, 2), System.Globalization.NumberStyles.HexNumber);
                     iPtr = iPtr + 2;
                     // Older firmware leaves the gateway and data target as all zeros, with the ECD
                     // delay at 50 and the NV delay at 10.
@@ -2122,7 +2122,7 @@ namespace BMDALI_Manager
 
             // The UDP control byte goes into column 17 as two hex digits and is decoded bit by bit
             // in PrimeDetails.
-            item.SubItems.Add(iTrace.ToString("X2"));
+            item.SubItems.Add(iUDPControl.ToString("X2"));
 
             // ECD delay is shown as at least 15. Because of this floor, the below-10 fallback in
             // PrimeDetails never applies to rows made here.
@@ -2384,38 +2384,38 @@ namespace BMDALI_Manager
             // Packs the UDP control byte in the same bit layout PrimeDetails decodes. Example: DMS
             // ON, profile refresh and LAST KNOWN give 0x01 | 0x02 | 0x60 = 0x63.
             int iDeviceMOde = cboUDP.SelectedIndex;
-            int iStep1 ;
+            int iUDPControl ;
             if (iDeviceMOde == 0)
             {
-                iStep1 = 0;
+                iUDPControl = 0;
             }
             else if (iDeviceMOde == 1)
             {
-                iStep1 = 0x01;
+                iUDPControl = 0x01;
             }
             else
             {
-                iStep1 = 0x09;
+                iUDPControl = 0x09;
             }
             if (chkProfileStart.Checked)
             {
-                iStep1 |= 0x02;
+                iUDPControl |= 0x02;
             }
             if (chkNVRefresh.Checked)
             {
-                iStep1 |= 0x04;
+                iUDPControl |= 0x04;
             }
             if (cboPowerRestore.SelectedIndex == 1)
             {
-                iStep1 |= 0x10;
+                iUDPControl |= 0x10;
             }
             if (cboSelectorDefault.SelectedIndex == 1)
             {
-                iStep1 |= 0x20;
+                iUDPControl |= 0x20;
             }
             else if (cboSelectorDefault.SelectedIndex == 2)
             {
-                iStep1 |= 0x60;
+                iUDPControl |= 0x60;
             }
 
             iECDDelay = (byte)numDelay.Value;
@@ -2470,7 +2470,7 @@ namespace BMDALI_Manager
                                                 txtLoopB.Text.PadRight(10, ' ') +
                                                 iStatus.ToString("00") +
                                                 iLevel.ToString("X2") +
-                                                iStep1.ToString("X2") +
+                                                iUDPControl.ToString("X2") +
                                                 byte.Parse(txtGateway1.Text).ToString("X2") + byte.Parse(txtGateway2.Text).ToString("X2") + byte.Parse(txtGateway3.Text).ToString("X2") + byte.Parse(txtGateway4.Text).ToString("X2") +
                                                 iECDDelay.ToString("X2") +
                                                 byte.Parse(txtDataAddress1.Text).ToString("X2") + byte.Parse(txtDataAddress2.Text).ToString("X2") + byte.Parse(txtDataAddress3.Text).ToString("X2") + byte.Parse(txtDataAddress4.Text).ToString("X2") +
