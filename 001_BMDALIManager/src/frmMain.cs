@@ -2383,13 +2383,13 @@ namespace BMDALI_Manager
 
             // Packs the UDP control byte in the same bit layout PrimeDetails decodes. Example: DMS
             // ON, profile refresh and LAST KNOWN give 0x01 | 0x02 | 0x60 = 0x63.
-            int iDeviceMOde = cboUDP.SelectedIndex;
+            int iDeviceMode = cboUDP.SelectedIndex;
             int iUDPControl ;
-            if (iDeviceMOde == 0)
+            if (iDeviceMode == 0)
             {
                 iUDPControl = 0;
             }
-            else if (iDeviceMOde == 1)
+            else if (iDeviceMode == 1)
             {
                 iUDPControl = 0x01;
             }
