@@ -18,7 +18,7 @@ namespace BMDALI_Manager
         /// <summary>
         /// Same port as GroupPort, because devices reply to the port the search was sent to.
         /// </summary>
-        private IPEndPoint listenerIP = new IPEndPoint(IPAddress.Any,1235);
+        private IPEndPoint listenerIP = new IPEndPoint(IPAddress.Any,GroupPort);
 
 	    /// <summary>
 	    /// Column positions in lvModules. ParseWhoAreYou adds sub-items in this order, and
@@ -1811,10 +1811,10 @@ namespace BMDALI_Manager
 
             // Extended info
 
-            string sLocation, sSiteCode, sLoopAHead, sLoopsBHead;
+            string sLocation, sSiteCode, sLoopAHead, sLoopBHead;
 
             int iLoopAStatus, iModeTrace, iVersion, iLevel;
-            int iTrace = 0;
+            int iUDPControl = 0;
 
             byte iECDDelay = 50;
             byte iNVDelay = 10;
@@ -1906,11 +1906,11 @@ namespace BMDALI_Manager
 
             try
             {
-                sLoopsBHead = Msg.Substring(iPtr, 10);
+                sLoopBHead = Msg.Substring(iPtr, 10);
             }
             catch
             {
-                sLoopsBHead = "Loop B";
+                sLoopBHead = "Loop B";
             }
             iPtr += 10;
 
@@ -1974,7 +1974,7 @@ namespace BMDALI_Manager
                     iPtr = iPtr + 2;
 
                     // UDP control byte
-                    iTrace = int.Parse(Msg.Substring(iPtr, 2), System.Globalization.NumberStyles.HexNumber);
+                    iUDPControl = int.Parse(Msg.Substring(iPtr, 2), System.Globalization.NumberStyles.HexNumber);
                     iPtr = iPtr + 2;
                     // Older firmware leaves the gateway and data target as all zeros, with the ECD
                     // delay at 50 and the NV delay at 10.
@@ -2096,7 +2096,7 @@ namespace BMDALI_Manager
 
             // Loop B
 
-            item.SubItems.Add(sLoopsBHead.Trim());
+            item.SubItems.Add(sLoopBHead.Trim());
 
 
             // Trace
@@ -2122,7 +2122,7 @@ namespace BMDALI_Manager
 
             // The UDP control byte goes into column 17 as two hex digits and is decoded bit by bit
             // in PrimeDetails.
-            item.SubItems.Add(iTrace.ToString("X2"));
+            item.SubItems.Add(iUDPControl.ToString("X2"));
 
             // ECD delay is shown as at least 15. Because of this floor, the below-10 fallback in
             // PrimeDetails never applies to rows made here.
@@ -2230,29 +2230,29 @@ namespace BMDALI_Manager
 
 			try
 			{
-				txtType.Text = lvModules.FocusedItem.SubItems[0].Text;
-				txtMAC.Text = lvModules.FocusedItem.SubItems[3].Text;
-				txtIP1.Text = lvModules.FocusedItem.SubItems[4].Text.Substring(0,3);
-				txtIP2.Text = lvModules.FocusedItem.SubItems[4].Text.Substring(4,3);
-				txtIP3.Text = lvModules.FocusedItem.SubItems[4].Text.Substring(8,3);
-				txtIP4.Text = lvModules.FocusedItem.SubItems[4].Text.Substring(12,3);
-				txtMask1.Text = lvModules.FocusedItem.SubItems[5].Text.Substring(0,3);
-				txtMask2.Text = lvModules.FocusedItem.SubItems[5].Text.Substring(4,3);
-				txtMask3.Text = lvModules.FocusedItem.SubItems[5].Text.Substring(8,3);
-				txtMask4.Text = lvModules.FocusedItem.SubItems[5].Text.Substring(12,3);
-				txtPort.Text = lvModules.FocusedItem.SubItems[6].Text;
-				txtSiteCode.Text = lvModules.FocusedItem.SubItems[7].Text;
-				txtPanelID.Text = lvModules.FocusedItem.SubItems[8].Text;
-				txtDescription.Text = lvModules.FocusedItem.SubItems[9].Text;
-				txtLocation.Text = lvModules.FocusedItem.SubItems[10].Text;
+				txtType.Text = lvModules.FocusedItem.SubItems[VIEW_MODEL].Text;
+				txtMAC.Text = lvModules.FocusedItem.SubItems[VIEW_MAC].Text;
+				txtIP1.Text = lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(0,3);
+				txtIP2.Text = lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(4,3);
+				txtIP3.Text = lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(8,3);
+				txtIP4.Text = lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(12,3);
+				txtMask1.Text = lvModules.FocusedItem.SubItems[VIEW_MASK].Text.Substring(0,3);
+				txtMask2.Text = lvModules.FocusedItem.SubItems[VIEW_MASK].Text.Substring(4,3);
+				txtMask3.Text = lvModules.FocusedItem.SubItems[VIEW_MASK].Text.Substring(8,3);
+				txtMask4.Text = lvModules.FocusedItem.SubItems[VIEW_MASK].Text.Substring(12,3);
+				txtPort.Text = lvModules.FocusedItem.SubItems[VIEW_PORT].Text;
+				txtSiteCode.Text = lvModules.FocusedItem.SubItems[VIEW_SITECODE].Text;
+				txtPanelID.Text = lvModules.FocusedItem.SubItems[VIEW_PANEL].Text;
+				txtDescription.Text = lvModules.FocusedItem.SubItems[VIEW_DESCRIPTION].Text;
+				txtLocation.Text = lvModules.FocusedItem.SubItems[VIEW_LOCATION].Text;
 				// Level text lies between -20 and 234, inside nudLevel's range, so setting Value
 				// does not throw for rows from ParseWhoAreYou.
-				nudLevel.Value = Convert.ToInt16( lvModules.FocusedItem.SubItems[11].Text);
-				txtLoopA.Text = lvModules.FocusedItem.SubItems[12].Text;
-				txtLoopB.Text = lvModules.FocusedItem.SubItems[13].Text;
+				nudLevel.Value = Convert.ToInt16( lvModules.FocusedItem.SubItems[VIEW_LEVEL].Text);
+				txtLoopA.Text = lvModules.FocusedItem.SubItems[VIEW_LOOPA].Text;
+				txtLoopB.Text = lvModules.FocusedItem.SubItems[VIEW_LOOPB].Text;
                 // Bit 0x02 is Run and bit 0x04 is trace on. UpdateDetails writes the same bits
                 // back.
-                Byte iMode = byte.Parse(lvModules.FocusedItem.SubItems[15].Text, System.Globalization.NumberStyles.HexNumber);
+                Byte iMode = byte.Parse(lvModules.FocusedItem.SubItems[VIEW_STATUS].Text, System.Globalization.NumberStyles.HexNumber);
                 if ((iMode & 0x02) == 0x02)
                 {
                     optRun.Checked = true;
@@ -2270,14 +2270,14 @@ namespace BMDALI_Manager
                     cboTrace.SelectedIndex = 0;
                 }
 
-                txtGateway1.Text = lvModules.FocusedItem.SubItems[16].Text.Substring(0,3);
-				txtGateway2.Text = lvModules.FocusedItem.SubItems[16].Text.Substring(4,3);
-				txtGateway3.Text = lvModules.FocusedItem.SubItems[16].Text.Substring(8,3);
-				txtGateway4.Text = lvModules.FocusedItem.SubItems[16].Text.Substring(12,3);
+                txtGateway1.Text = lvModules.FocusedItem.SubItems[VIEW_GATEWAY].Text.Substring(0,3);
+				txtGateway2.Text = lvModules.FocusedItem.SubItems[VIEW_GATEWAY].Text.Substring(4,3);
+				txtGateway3.Text = lvModules.FocusedItem.SubItems[VIEW_GATEWAY].Text.Substring(8,3);
+				txtGateway4.Text = lvModules.FocusedItem.SubItems[VIEW_GATEWAY].Text.Substring(12,3);
                 // Bits of the UDP control byte: 0x09 selects the status broadcast, 0x02 is profile
                 // refresh, 0x04 is NV refresh, 0x10 is power restore and 0x60 is the selector
                 // default. UpdateDetails packs the same bits, so the two must change together.
-                iMode = byte.Parse(lvModules.FocusedItem.SubItems[17].Text, System.Globalization.NumberStyles.HexNumber);
+                iMode = byte.Parse(lvModules.FocusedItem.SubItems[VIEW_UDP].Text, System.Globalization.NumberStyles.HexNumber);
                 byte uTargetDMS = (byte)(iMode & 0x09);
                 // In the 0x09 field, 0 means DMS OFF and 0x01 means DMS ON. Any other value, 0x08
                 // or 0x09, shows as DMS REPEAT.
@@ -2332,13 +2332,13 @@ namespace BMDALI_Manager
                     cboSelectorDefault.SelectedIndex = 2;
                 }
 
-                Byte uDelay = byte.Parse(lvModules.FocusedItem.SubItems[18].Text, System.Globalization.NumberStyles.HexNumber);
+                Byte uDelay = byte.Parse(lvModules.FocusedItem.SubItems[VIEW_DELAY].Text, System.Globalization.NumberStyles.HexNumber);
 
                 // numDelay's minimum is 10, so a smaller value would throw. It is replaced with 50
                 // instead.
                 if (uDelay >= 10)
                 {
-                    numDelay.Value = (decimal)uDelay;
+                    numDelay.Value = uDelay;
                 }
                 else
                 {
@@ -2346,18 +2346,18 @@ namespace BMDALI_Manager
                 }
 
                 // ECD Target
-                this.txtDataAddress1.Text = lvModules.FocusedItem.SubItems[19].Text.Substring(0, 3);
-                this.txtDataAddress2.Text = lvModules.FocusedItem.SubItems[19].Text.Substring(4, 3);
-                this.txtDataAddress3.Text = lvModules.FocusedItem.SubItems[19].Text.Substring(8, 3);
-                this.txtDataAddress4.Text = lvModules.FocusedItem.SubItems[19].Text.Substring(12, 3);
+                this.txtDataAddress1.Text = lvModules.FocusedItem.SubItems[VIEW_DATA_TARGET].Text.Substring(0, 3);
+                this.txtDataAddress2.Text = lvModules.FocusedItem.SubItems[VIEW_DATA_TARGET].Text.Substring(4, 3);
+                this.txtDataAddress3.Text = lvModules.FocusedItem.SubItems[VIEW_DATA_TARGET].Text.Substring(8, 3);
+                this.txtDataAddress4.Text = lvModules.FocusedItem.SubItems[VIEW_DATA_TARGET].Text.Substring(12, 3);
 
-                Byte uNVDelay = byte.Parse(lvModules.FocusedItem.SubItems[20].Text, System.Globalization.NumberStyles.HexNumber);
+                Byte uNVDelay = byte.Parse(lvModules.FocusedItem.SubItems[VIEW_NVDELAY].Text, System.Globalization.NumberStyles.HexNumber);
 
                 // numNVDelay also has a minimum of 10, so a smaller value is replaced with 10, its
                 // default.
                 if (uNVDelay >= 10)
                 {
-                    numNVDelay.Value = (decimal)uNVDelay;
+                    numNVDelay.Value = uNVDelay;
                 }
                 else
                 {
@@ -2376,8 +2376,6 @@ namespace BMDALI_Manager
 
 		private void UpdateDetails()
 		{
-            BMDALI_Manager.Properties.Settings AppSettings = new BMDALI_Manager.Properties.Settings();
-			
             string sMsg, sData;
 			byte iStatus;
             byte iECDDelay, uNVDelay;
@@ -2385,39 +2383,39 @@ namespace BMDALI_Manager
 
             // Packs the UDP control byte in the same bit layout PrimeDetails decodes. Example: DMS
             // ON, profile refresh and LAST KNOWN give 0x01 | 0x02 | 0x60 = 0x63.
-            int iDeviceMOde = cboUDP.SelectedIndex;
-            int iStep1 ;
-            if (iDeviceMOde == 0)
+            int iDeviceMode = cboUDP.SelectedIndex;
+            int iUDPControl ;
+            if (iDeviceMode == 0)
             {
-                iStep1 = 0;
+                iUDPControl = 0;
             }
-            else if (iDeviceMOde == 1)
+            else if (iDeviceMode == 1)
             {
-                iStep1 = 0x01;
+                iUDPControl = 0x01;
             }
             else
             {
-                iStep1 = 0x09;
+                iUDPControl = 0x09;
             }
             if (chkProfileStart.Checked)
             {
-                iStep1 |= 0x02;
+                iUDPControl |= 0x02;
             }
             if (chkNVRefresh.Checked)
             {
-                iStep1 |= 0x04;
+                iUDPControl |= 0x04;
             }
             if (cboPowerRestore.SelectedIndex == 1)
             {
-                iStep1 |= 0x10;
+                iUDPControl |= 0x10;
             }
             if (cboSelectorDefault.SelectedIndex == 1)
             {
-                iStep1 |= 0x20;
+                iUDPControl |= 0x20;
             }
             else if (cboSelectorDefault.SelectedIndex == 2)
             {
-                iStep1 |= 0x60;
+                iUDPControl |= 0x60;
             }
 
             iECDDelay = (byte)numDelay.Value;
@@ -2472,7 +2470,7 @@ namespace BMDALI_Manager
                                                 txtLoopB.Text.PadRight(10, ' ') +
                                                 iStatus.ToString("00") +
                                                 iLevel.ToString("X2") +
-                                                iStep1.ToString("X2") +
+                                                iUDPControl.ToString("X2") +
                                                 byte.Parse(txtGateway1.Text).ToString("X2") + byte.Parse(txtGateway2.Text).ToString("X2") + byte.Parse(txtGateway3.Text).ToString("X2") + byte.Parse(txtGateway4.Text).ToString("X2") +
                                                 iECDDelay.ToString("X2") +
                                                 byte.Parse(txtDataAddress1.Text).ToString("X2") + byte.Parse(txtDataAddress2.Text).ToString("X2") + byte.Parse(txtDataAddress3.Text).ToString("X2") + byte.Parse(txtDataAddress4.Text).ToString("X2") +
@@ -2504,9 +2502,7 @@ namespace BMDALI_Manager
         private string MakeIP()
         {
 
-            string SegPaddedIP;
-            SegPaddedIP = TextSupport.MakeIPString(this.txtIP1.Text, this.txtIP2.Text, this.txtIP3.Text, this.txtIP4.Text);
-            return SegPaddedIP;
+            return TextSupport.MakeIPString(this.txtIP1.Text, this.txtIP2.Text, this.txtIP3.Text, this.txtIP4.Text);
         }
 
 		private void Launch(string AppName)
@@ -2546,16 +2542,16 @@ namespace BMDALI_Manager
 				string sURL;
 				byte b;
 
-				b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(0,3));
+				b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(0,3));
 				sURL = "http://" + b.ToString("0");
 
-				b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(4,3));
+				b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(4,3));
 				sURL = sURL + "." + b.ToString("0");
 
-				b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(8,3));
+				b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(8,3));
 				sURL = sURL + "." + b.ToString("0");
 
-				b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(12,3));
+				b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(12,3));
 				sURL = sURL + "." + b.ToString("0");
 
 				if (Environment.OSVersion.Platform == PlatformID.Unix)
@@ -2574,16 +2570,16 @@ namespace BMDALI_Manager
             {
 
 
-                b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(0, 3));
+                b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(0, 3));
                 sURL = "ftp://" + b.ToString("0");
 
-                b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(4, 3));
+                b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(4, 3));
                 sURL = sURL + "." + b.ToString("0");
 
-                b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(8, 3));
+                b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(8, 3));
                 sURL = sURL + "." + b.ToString("0");
 
-                b = Convert.ToByte(lvModules.FocusedItem.SubItems[4].Text.Substring(12, 3));
+                b = Convert.ToByte(lvModules.FocusedItem.SubItems[VIEW_IP].Text.Substring(12, 3));
                 sURL = sURL + "." + b.ToString("0");
                 sURL = sURL + "/Flash%20Storage/";
                 if (Environment.OSVersion.Platform == PlatformID.Unix)
@@ -2652,7 +2648,7 @@ namespace BMDALI_Manager
 
             // The panel type is read from the description column, index 9. A description of
             // exactly "DC230" opens FTP instead of the monitor.
-            sPanelType = lvModules.FocusedItem.SubItems[9].Text.Trim();
+            sPanelType = lvModules.FocusedItem.SubItems[VIEW_DESCRIPTION].Text.Trim();
 
             // DC230 controllers are opened over FTP
 
@@ -2665,7 +2661,7 @@ namespace BMDALI_Manager
 
                 // The database name is the description plus the panel ID, for example
                 // "Lobby_12.mdb". A row with a non-numeric ID throws here.
-                int iPanelID = Convert.ToInt32(lvModules.FocusedItem.SubItems[8].Text);
+                int iPanelID = Convert.ToInt32(lvModules.FocusedItem.SubItems[VIEW_PANEL].Text);
                 DbName = sPanelType + "_" + iPanelID.ToString() + ".mdb";
 
                 LaunchDALI(DbName);
@@ -2675,7 +2671,7 @@ namespace BMDALI_Manager
         {
             try
             {
-                string sVer = lvModules.FocusedItem.SubItems[0].Text;
+                string sVer = lvModules.FocusedItem.SubItems[VIEW_MODEL].Text;
             }
             catch {}
 
@@ -2756,11 +2752,7 @@ namespace BMDALI_Manager
 
 		private void toolBar_ButtonClick(object sender, System.Windows.Forms.ToolBarButtonClickEventArgs e)
 		{
-			System.Windows.Forms.ToolBarButton TheButton;
-
-			TheButton = e.Button ;
-			
-			switch (toolBar.Buttons.IndexOf(TheButton))
+			switch (toolBar.Buttons.IndexOf(e.Button))
 			{
 
 				case 0:		// Search Network
@@ -2873,9 +2865,6 @@ namespace BMDALI_Manager
             }
 			if (dlg.ShowDialog() == DialogResult.OK)
 			{
-				int iLevel;
-				iLevel =  dlg.m_Level;
-
 				ClearDetails();
 
                 lvModules.Items.Clear();
@@ -2883,7 +2872,7 @@ namespace BMDALI_Manager
                 this.StartListener();
 
                 // Level goes in as two hex digits. Example: level 12 gives "$000502004000C00*".
-                sMsg = "$00050200400" + iLevel.ToString("X2") + "00*";
+                sMsg = "$00050200400" + dlg.m_Level.ToString("X2") + "00*";
                 Send(sMsg);
 			}
 		}
