@@ -916,8 +916,8 @@ public partial class frmMain : System.Windows.Forms.Form
 
             try
             {
-                DaliController m_Controller = (DaliController)Item.Tag;
-                sIP = m_Controller.IPAddress;
+                DaliController controller = (DaliController)Item.Tag;
+                sIP = controller.IPAddress;
                 Panel = int.Parse(Item.SubItems[1].Text);
                 string sBallastAddr = Item.SubItems[5].Text;
                 // The device code carries the loop and the address. A "PA" prefix means loop 0 and
