@@ -2820,9 +2820,9 @@ public partial class frmMain : System.Windows.Forms.Form
 
                 DaliController cCont;
                 // Now store each record
-                foreach (ListViewItem itemSQLServer in lvwDevices.Items)
+                foreach (ListViewItem item in lvwDevices.Items)
                 {
-                    cCont = (DaliController)itemSQLServer.Tag;
+                    cCont = (DaliController)item.Tag;
                     // Controller ID, level and site code go in unquoted, so those columns must
                     // hold numbers.
                     strData =
@@ -2831,18 +2831,18 @@ public partial class frmMain : System.Windows.Forms.Form
                         nID.ToString() + "," +
                         "'" + SqlText(cCont.Database) + "'," +
                         "'" + SqlText(cCont.IPAddress) + "'," +
-                        itemSQLServer.SubItems[1].Text + "," +
-                        "'" + SqlText(itemSQLServer.SubItems[4].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[5].Text) + "'," + 
-                        "'" + SqlText(itemSQLServer.SubItems[6].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[7].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[8].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[COL_STATUS].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[9].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[COL_CONDITION].Text) + "'," +
-                        itemSQLServer.SubItems[3].Text+"," +
-                        itemSQLServer.SubItems[0].Text + "," +
-                        "'" + SqlText(itemSQLServer.SubItems[2].Text) + "'" +
+                        item.SubItems[1].Text + "," +
+                        "'" + SqlText(item.SubItems[4].Text) + "'," +
+                        "'" + SqlText(item.SubItems[5].Text) + "'," + 
+                        "'" + SqlText(item.SubItems[6].Text) + "'," +
+                        "'" + SqlText(item.SubItems[7].Text) + "'," +
+                        "'" + SqlText(item.SubItems[8].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_STATUS].Text) + "'," +
+                        "'" + SqlText(item.SubItems[9].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_CONDITION].Text) + "'," +
+                        item.SubItems[3].Text+"," +
+                        item.SubItems[0].Text + "," +
+                        "'" + SqlText(item.SubItems[2].Text) + "'" +
                         ")";
                     DB.ExecuteSql(strData);
                 }
