@@ -781,7 +781,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 // Column 9 is COL_DATE.
                 Item.SubItems[COL_STATUS].Text = sStatus;
-                Item.SubItems[9].Text = sDate;
+                Item.SubItems[COL_DATE].Text = sDate;
                 Item.SubItems[COL_CONDITION].Text = sCondition;
             }
         }
@@ -918,8 +918,8 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 DaliController controller = (DaliController)Item.Tag;
                 sIP = controller.IPAddress;
-                Panel = int.Parse(Item.SubItems[1].Text);
-                string sBallastAddr = Item.SubItems[5].Text;
+                Panel = int.Parse(Item.SubItems[COL_CONTROLLERID].Text);
+                string sBallastAddr = Item.SubItems[COL_DEVICECODE].Text;
                 // The device code carries the loop and the address. A "PA" prefix means loop 0 and
                 // any other two-character prefix means loop 1; the digits after the prefix are the
                 // address. Example: "PA12" gives Loop 0, Addr 12. If parsing fails, the outputs
@@ -2831,18 +2831,18 @@ public partial class frmMain : System.Windows.Forms.Form
                         nID.ToString() + "," +
                         "'" + SqlText(cCont.Database) + "'," +
                         "'" + SqlText(cCont.IPAddress) + "'," +
-                        item.SubItems[1].Text + "," +
-                        "'" + SqlText(item.SubItems[4].Text) + "'," +
-                        "'" + SqlText(item.SubItems[5].Text) + "'," + 
-                        "'" + SqlText(item.SubItems[6].Text) + "'," +
-                        "'" + SqlText(item.SubItems[7].Text) + "'," +
-                        "'" + SqlText(item.SubItems[8].Text) + "'," +
+                        item.SubItems[COL_CONTROLLERID].Text + "," +
+                        "'" + SqlText(item.SubItems[COL_DALI].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_DEVICECODE].Text) + "'," + 
+                        "'" + SqlText(item.SubItems[COL_DEVICETYPE].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_LUMINAIRE].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_LOCATION].Text) + "'," +
                         "'" + SqlText(item.SubItems[COL_STATUS].Text) + "'," +
-                        "'" + SqlText(item.SubItems[9].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_DATE].Text) + "'," +
                         "'" + SqlText(item.SubItems[COL_CONDITION].Text) + "'," +
-                        item.SubItems[3].Text+"," +
-                        item.SubItems[0].Text + "," +
-                        "'" + SqlText(item.SubItems[2].Text) + "'" +
+                        item.SubItems[COL_LEVEL].Text+"," +
+                        item.SubItems[COL_SITECODE].Text + "," +
+                        "'" + SqlText(item.SubItems[COL_DB].Text) + "'" +
                         ")";
                     DB.ExecuteSql(strData);
                 }
@@ -2927,7 +2927,7 @@ public partial class frmMain : System.Windows.Forms.Form
                     }
                     // The file names no controller: the row takes its panel's, as LoadSheet does.
                     int nPanel;
-                    int.TryParse(item.SubItems[1].Text, out nPanel);
+                    int.TryParse(item.SubItems[COL_CONTROLLERID].Text, out nPanel);
                     item.Tag = m_DaliHome.GetController(nPanel);
                 }
                 objReader.Close();
@@ -3040,7 +3040,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 {
                     // A right-click shows the database and address of the row's controller, found
                     // by the ControllerID column.
-                    int nPanel = int.Parse(listItem.SubItems[1].Text);
+                    int nPanel = int.Parse(listItem.SubItems[COL_CONTROLLERID].Text);
                     DaliController cCon = m_DaliHome.GetController(nPanel);
                     if (cCon != null)
                     {
