@@ -1292,8 +1292,8 @@ public partial class frmMain : System.Windows.Forms.Form
         private bool IsTestInprogress(byte Status)
         {
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
             // Bit 32 of the emergency mode marks a running duration test and bit 16 a running
             // function test. Only the bit for m_Mode counts, so status and open modes always give
@@ -1302,7 +1302,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
                 {
-                    bEmergency = true;
+                    bDuration = true;
                 }
             }
 
@@ -1310,11 +1310,11 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
                 {
-                    bDuration = true;
+                    bFunction = true;
                 }
             }
 
-            if (bEmergency || bDuration) 
+            if (bDuration || bFunction) 
             {
                 bValue = true;
             }
@@ -1329,15 +1329,15 @@ public partial class frmMain : System.Windows.Forms.Form
         private bool IsTestPending(byte Status)
         {
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
 
             if ((Status & 32) == 32)
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
                 {
-                    bEmergency = true;
+                    bDuration = true;
                 }
             }
 
@@ -1345,11 +1345,11 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
                 {
-                    bDuration = true;
+                    bFunction = true;
                 }
             }
 
-            if (bEmergency || bDuration)
+            if (bDuration || bFunction)
             {
                 bValue = true;
             }
@@ -1362,15 +1362,15 @@ public partial class frmMain : System.Windows.Forms.Form
         {
             byte n1;
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
             bValue = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_STATUS, out n1);
             if ((n1 & 32) == 32)
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
                 {
-                    bEmergency = true;
+                    bDuration = true;
                 }
             }
 
@@ -1378,11 +1378,11 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
                 {
-                    bDuration = true;
+                    bFunction = true;
                 }
             }
 
-            if (bEmergency || bDuration)
+            if (bDuration || bFunction)
             {
                 bValue = true;
             }
@@ -1392,8 +1392,8 @@ public partial class frmMain : System.Windows.Forms.Form
         private bool IsTestComplete(byte Status)
         {
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
             // Bit 4 marks a finished duration test and bit 2 a finished function test, taken only
             // for the current mode.
@@ -1401,7 +1401,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
                 {
-                    bEmergency = true;
+                    bDuration = true;
                 }
             }
 
@@ -1409,11 +1409,11 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
                 {
-                    bDuration = true;
+                    bFunction = true;
                 }
             }
 
-            if (bEmergency || bDuration)
+            if (bDuration || bFunction)
             {
                 bValue = true;
             }
@@ -1424,8 +1424,8 @@ public partial class frmMain : System.Windows.Forms.Form
         private bool IsTestFailed(byte Status)
         {
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
             // Bit 128 is a duration failure and bit 64 a function failure. Open mode accepts
             // either one.
@@ -1436,7 +1436,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION ||
                     m_Mode == DaliUtils.modDALI.EMTestType.TEST_OPEN)
                 {
-                    bEmergency = true;
+                    bDuration = true;
                 }
             }
             if ((Status & 64) == 64)
@@ -1446,7 +1446,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION ||
                     m_Mode == DaliUtils.modDALI.EMTestType.TEST_OPEN)
                 {
-                    bDuration = true;
+                    bFunction = true;
                 }
             }
 
@@ -1456,7 +1456,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
             if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_OPEN)
             {
-                if (bEmergency || bDuration)
+                if (bDuration || bFunction)
                 {
                     bValue = true;
                 }
@@ -1464,14 +1464,14 @@ public partial class frmMain : System.Windows.Forms.Form
             }
             else if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
             {
-                if (bEmergency)
+                if (bDuration)
                 {
                     bValue = true;
                 }
             }
             else if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
             {
-                if (bDuration)
+                if (bFunction)
                 {
                     bValue = true;
                 }
