@@ -696,10 +696,10 @@ public partial class frmMain : System.Windows.Forms.Form
             byte[] retArray;
             uint nRetVal;
             bool bResponse = false;
-            bool bDone = true;
+            bool bRetry = true;
             returnByte = 0;
 
-            for (int i = 0; bDone && i < 3; i++)
+            for (int i = 0; bRetry && i < 3; i++)
             {
                 // Up to three sends. The loop ends at the first three-byte reply whose first byte
                 // has bit 0 set, and the second byte of that reply is the answer.
@@ -714,7 +714,7 @@ public partial class frmMain : System.Windows.Forms.Form
                     {
                         returnByte = retArray[1];
                         bResponse = true;
-                        bDone = false;
+                        bRetry = false;
                     }
                 }
             }
