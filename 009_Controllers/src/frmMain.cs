@@ -1360,13 +1360,13 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private bool IsTestPendingRetrieve(byte Addr)
         {
-            byte n1;
+            byte nStatus;
             bool bValue = false;
             bool bFunction = false;
             bool bDuration = false;
 
-            bValue = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_STATUS, out n1);
-            if ((n1 & 32) == 32)
+            bValue = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_STATUS, out nStatus);
+            if ((nStatus & 32) == 32)
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
                 {
@@ -1374,7 +1374,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 }
             }
 
-            if ((n1 & 16) == 16)
+            if ((nStatus & 16) == 16)
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
                 {
@@ -1548,10 +1548,10 @@ public partial class frmMain : System.Windows.Forms.Form
             byte Loop = 0;
             byte Addr = 0;
             bool bConnected = false;
-            byte n1 = 0;
-            byte n2 = 0;
-            byte n3 = 0;
-            byte n4 = 0;
+            byte nAnswer = 0;
+            byte nDurationTime = 0;
+            byte nEmgStatus = 0;
+            byte nFailureStatus = 0;
             bool bInProgress = false;
             string sResult = string.Empty;
             string sValue;
@@ -1609,8 +1609,8 @@ public partial class frmMain : System.Windows.Forms.Form
                     // Up to three rounds of BallastQuery, each with up to three sends, with 2 s
                     // between failed rounds. Setting iLoop to 100 ends the loop on the first reply
                     // of 1. Only device type 1 goes on to the emergency queries.
-                    bConnected = BallastQuery(Addr, QUERY_DEVICE_TYPE, out n1);
-                    if (bConnected && n1 == 0x01)
+                    bConnected = BallastQuery(Addr, QUERY_DEVICE_TYPE, out nAnswer);
+                    if (bConnected && nAnswer == 0x01)
                     {
                         iLoop = 100;
                     }
@@ -1627,7 +1627,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 }
                 else
                 {
-                    if (n1 != 0x01)
+                    if (nAnswer != 0x01)
                     {
                         String sResult1 = "Dali Ballast";
                         sCondition = "ERROR";
@@ -1638,16 +1638,16 @@ public partial class frmMain : System.Windows.Forms.Form
                     }
 
                     // Query the device
-                    bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out n1);
+                    bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out nAnswer);
                     if (bConnected)
                     {
                         Thread.Sleep(100);
-                        bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_STATUS, out n3);
+                        bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_STATUS, out nEmgStatus);
                     }
                     if (bConnected)
                     {
                         Thread.Sleep(100);
-                        bConnected = ExtendedQuery(Addr, 1, QUERY_FAILURE_STATUS, out n4);
+                        bConnected = ExtendedQuery(Addr, 1, QUERY_FAILURE_STATUS, out nFailureStatus);
                     }
 
                     if (!bConnected)
@@ -1662,21 +1662,21 @@ public partial class frmMain : System.Windows.Forms.Form
 
                     // Emergency mode
 
-                    n1 = FilterEmergencyMode(n1);
-                    if (IsTestInprogress(n1))
+                    nAnswer = FilterEmergencyMode(nAnswer);
+                    if (IsTestInprogress(nAnswer))
                     {
                         // Remembered so that a later poll, finding the test no longer running,
                         // evaluates its outcome.
                         m_DaliHome.SetInProgress(nPanel, Loop, Addr, true);
                     }
 
-                    sResult = m_modDali.EmgModeText(n1);
+                    sResult = m_modDali.EmgModeText(nAnswer);
                     Thread.Sleep(100);
 
                     // We only look at status if either its in complete or pending status
 
-                    bFail = IsTestPending(n3);
-                    bInProgress = IsTestInprogress(n1);
+                    bFail = IsTestPending(nEmgStatus);
+                    bInProgress = IsTestInprogress(nAnswer);
                     // && binds tighter than ||, so this reads as three cases: (not running now,
                     // but marked in progress earlier), or poll-only, or (pending bit set and not
                     // running). Only in those cases are the status and failure bytes reported.
@@ -1687,8 +1687,8 @@ public partial class frmMain : System.Windows.Forms.Form
                         // What type of test running?
                         // Emergency or Duration?
 
-                        n3 = FilterEmergencyStatus(n3);
-                        sValue = m_modDali.EmergencyStatusText(n3);
+                        nEmgStatus = FilterEmergencyStatus(nEmgStatus);
+                        sValue = m_modDali.EmergencyStatusText(nEmgStatus);
                         if (sResult.Length > 0 && sValue.Length > 0)
                         {
                             sResult += ",";
@@ -1697,12 +1697,12 @@ public partial class frmMain : System.Windows.Forms.Form
 
                         // Flags - check for failures
 
-                        bFail = IsTestPending(n4);
+                        bFail = IsTestPending(nFailureStatus);
                         if (bFail)
                         {
                             // Failure found in s/base, show it
                             bFail = true;
-                            sValue = m_modDali.EmgFailureStatusText(n4, m_Mode, bFail, false);
+                            sValue = m_modDali.EmgFailureStatusText(nFailureStatus, m_Mode, bFail, false);
                             if (sResult.Length > 0 && sValue.Length > 0)
                             {
                                 sResult += ",";
@@ -1710,13 +1710,13 @@ public partial class frmMain : System.Windows.Forms.Form
                             sResult += sValue;
                         }
 
-                        bCompleted = IsTestComplete(n3);
+                        bCompleted = IsTestComplete(nEmgStatus);
                         if (bCompleted || m_JustPoll)
                         {
                             // Show s/base Failure if completed
 
-                            n4 = FilterFailureStatus(n4);
-                            sValue = m_modDali.EmgFailureStatusText(n4, m_Mode, bFail, bCompleted);
+                            nFailureStatus = FilterFailureStatus(nFailureStatus);
+                            sValue = m_modDali.EmgFailureStatusText(nFailureStatus, m_Mode, bFail, bCompleted);
                             if (sResult.Length > 0 && sValue.Length > 0)
                             {
                                 sResult += ",";
@@ -1727,7 +1727,7 @@ public partial class frmMain : System.Windows.Forms.Form
                             // PASS needs a completed test for the current mode and no failure bit
                             // for it. Anything else is ERROR, and the duration test result is
                             // appended to the text.
-                            if (IsTestFailed(n4) == false && bCompleted != false)
+                            if (IsTestFailed(nFailureStatus) == false && bCompleted != false)
                             {
                                 // Definitely good
                                 sCondition = "PASS";
@@ -1739,8 +1739,8 @@ public partial class frmMain : System.Windows.Forms.Form
                                 Thread.Sleep(100);
                                 // On error the duration test result is read and added to the
                                 // status text.
-                                bConnected = ExtendedQuery(Addr, 1, QUERY_DURATION_TEST_RESULT, out n2);
-                                sValue = m_modDali.ExtendedCmdValueText(1, QUERY_DURATION_TEST_RESULT, n2);
+                                bConnected = ExtendedQuery(Addr, 1, QUERY_DURATION_TEST_RESULT, out nDurationTime);
+                                sValue = m_modDali.ExtendedCmdValueText(1, QUERY_DURATION_TEST_RESULT, nDurationTime);
                                 if (sResult.Length > 0 && sValue.Length > 0)
                                 {
                                     sResult += ",";
@@ -2015,26 +2015,26 @@ public partial class frmMain : System.Windows.Forms.Form
                 }
                 Thread.Sleep(1000);
 
-                byte n1;
+                byte nMode;
                 bool bConnected;
-                n1 = 0;
-                bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out n1);
+                nMode = 0;
+                bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out nMode);
                 // After 1 s the mode must show the running bit for this test type. If it does not,
                 // the start is sent once more and checked again. The ballast is marked in progress
                 // only when the bit is seen over a working link.
                 if (bConnected)
                 {
-                    if (((n1 & 32) == 0 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION) ||
-                        ((n1 & 16) == 0 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION))
+                    if (((nMode & 32) == 0 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION) ||
+                        ((nMode & 16) == 0 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION))
                     {
                         SendStartEmergency(Addr);
                         Thread.Sleep(1000);
-                        n1 = 0;
-                        bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out n1);
+                        nMode = 0;
+                        bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out nMode);
                     }
 
-                    if (((n1 & 32) == 32 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION) ||
-                        ((n1 & 16) == 16 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION))
+                    if (((nMode & 32) == 32 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION) ||
+                        ((nMode & 16) == 16 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION))
                     {
                         if (bConnected)
                         {
