@@ -1146,7 +1146,7 @@ public partial class frmMain : System.Windows.Forms.Form
             string sCondition;
 
             ListViewItem item;
-            byte nIncr=0;
+            byte nDevice=0;
             bool bConnected;
             bool bStillGoing=true;
             if (GetNextAddress(out item, out strIP, out nPanel, out Loop, out Addr))
@@ -1154,7 +1154,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 // Got the next address to poll
 
                 bConnected = true;
-                GetBank(Loop, Addr, out m_BankPos, out nIncr);
+                GetBank(Loop, Addr, out m_BankPos, out nDevice);
                 FileText(strIP + " PanelID:" + nPanel.ToString() + " Loop:" + Loop.ToString() + " Addr:" + Addr.ToString());
 
                 // Check for a new IP address, or no connection
@@ -1206,7 +1206,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
                 // Good data?
 
-                if (m_Ballasts[nIncr].Controller == false || bConnected == false)
+                if (m_Ballasts[nDevice].Controller == false || bConnected == false)
                 {
                         // A failed bank read or no connection marks the row Offline and sets up a
                         // rescan.
@@ -1224,11 +1224,11 @@ public partial class frmMain : System.Windows.Forms.Form
                             m_GlobalErrors++;
                         }
                 }
-                else if (m_Ballasts[nIncr].Com > 0)
+                else if (m_Ballasts[nDevice].Com > 0)
                 {
                     // Com bit 2 means the status is unknown. Any other nonzero value is a comms
                     // error.
-                    if ((m_Ballasts[nIncr].Com & 2) == 2)
+                    if ((m_Ballasts[nDevice].Com & 2) == 2)
                     {
                         sResult = "Status Unknown";
                     }
@@ -1246,7 +1246,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 }
                 else
                 {
-                    byte Status = m_Ballasts[nIncr].Status;
+                    byte Status = m_Ballasts[nDevice].Status;
                     {
                         sResult = m_modDali.StatusText(Status);
                     }
