@@ -1035,7 +1035,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 Thread.Sleep(5000);
                 // Needed
-                object m_Lock = new object();
+                object oLock = new object();
                 while (bRun)
                 {
                     try
@@ -1060,13 +1060,13 @@ public partial class frmMain : System.Windows.Forms.Form
                             {
                                 case EMTestState.EMSTATE_START:
                                     ModeText("Test initialising");
-                                    lock (m_Lock)
+                                    lock (oLock)
                                     {
                                         DoStartEmergencyTest();
                                     }
                                     break;
                                 case EMTestState.EMSTATE_POLL1:
-                                    lock (m_Lock)
+                                    lock (oLock)
                                     {
                                         DoScanBallast();
                                     }
@@ -1082,7 +1082,7 @@ public partial class frmMain : System.Windows.Forms.Form
                                     DoEmergencyWait();
                                     break;
                                 case EMTestState.EMSTATE_POLL2:
-                                    lock (m_Lock)
+                                    lock (oLock)
                                     {
                                         DoScanBallast();
                                     }
