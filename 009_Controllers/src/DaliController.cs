@@ -74,7 +74,7 @@ namespace Controllers
             }
         }
 
-        public DaliLoop Getloop(byte Loop)
+        public DaliLoop GetLoop(byte Loop)
         {
             return m_Loop[Loop];
         }

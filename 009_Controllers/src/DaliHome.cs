@@ -30,7 +30,7 @@ namespace Controllers
 
         public DaliLoop GetLoop(int PanelID, byte Loop)
         {
-            return m_Controllers[PanelID].Getloop(Loop);
+            return m_Controllers[PanelID].GetLoop(Loop);
         }
 
 

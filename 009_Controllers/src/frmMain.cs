@@ -484,20 +484,20 @@ public partial class frmMain : System.Windows.Forms.Form
 
                     if (oleDRec.IsDBNull(2))
                     {
-                        m_Controller.Getloop(0).m_Description = String.Empty;
+                        m_Controller.GetLoop(0).m_Description = String.Empty;
                     }
                     else
                     {
-                        m_Controller.Getloop(0).m_Description = oleDRec.GetString(2);
+                        m_Controller.GetLoop(0).m_Description = oleDRec.GetString(2);
                     }
 
                     if (oleDRec.IsDBNull(3))
                     {
-                        m_Controller.Getloop(1).m_Description = String.Empty;
+                        m_Controller.GetLoop(1).m_Description = String.Empty;
                     }
                     else
                     {
-                        m_Controller.Getloop(1).m_Description = oleDRec.GetString(3);
+                        m_Controller.GetLoop(1).m_Description = oleDRec.GetString(3);
                     }
 
                     // Project levels are stored offset by 20. Example: stored 23 gives Level 3.
