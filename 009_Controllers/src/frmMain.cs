@@ -66,7 +66,7 @@ public partial class frmMain : System.Windows.Forms.Form
         private bool[] m_Bank = new bool[16];
         private DaliItem[] m_Ballasts = new DaliItem[129];
         /// <summary>
-        /// Indexed by GetType with values 0..4.
+        /// Indexed by GetNVType with values 0..4.
         /// </summary>
         private string[] m_NVType = new string[5] { "Point", "Light Sensor", "Sequence", "Group", "Ethernet (UDP)" };
         private string[] m_ProfileType = new string[] { "No Change", "Maint", "Action", "Toggle", "Advanced", "Dimmer", "Light Level", "Disabled","-" };
@@ -238,7 +238,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
         // Conversions
 
-        private string GetType(byte Value)
+        private string GetNVType(byte Value)
         {
             // Values 0..4 index m_NVType and others give "Null". A byte is never negative, so only
             // the upper bound matters.
@@ -2181,13 +2181,13 @@ public partial class frmMain : System.Windows.Forms.Form
             byte bytCmd = 0xE0;    // 224
             SendExtendedCommand(bytCmd);
         }
-        private void DALI_RestFunctionFlag()
+        private void DALI_ResetFunctionFlag()
         {
             byte bytCmd = RESET_FUNCTION_FLAG;    // 230
             SendExtendedCommand(bytCmd);
         }
 
-        private void DALI_RestDurationFlag()
+        private void DALI_ResetDurationFlag()
         {
             byte bytCmd = RESET_DURATION_FLAG;    // 231
             SendExtendedCommand(bytCmd);
@@ -2228,7 +2228,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
         // Templates
 
-        public void TempateOpen()
+        public void TemplateOpen()
         {
                 return;
         }
