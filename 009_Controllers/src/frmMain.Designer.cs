@@ -18,7 +18,7 @@ namespace Controllers
             this.components = new System.ComponentModel.Container();
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(frmMain));
             this.menuStrip1 = new System.Windows.Forms.MenuStrip();
-            this.mnuClearHighlights = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuFile = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuFileNew = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuFileNewTemplate = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuFileNewTest = new System.Windows.Forms.ToolStripMenuItem();
@@ -89,7 +89,7 @@ namespace Controllers
             // menuStrip1
             // 
             this.menuStrip1.Items.AddRange(new System.Windows.Forms.ToolStripItem[] {
-            this.mnuClearHighlights,
+            this.mnuFile,
             this.testsToolStripMenuItem,
             this.helpToolStripMenuItem,
             this.mnu,
@@ -100,9 +100,9 @@ namespace Controllers
             this.menuStrip1.TabIndex = 4;
             this.menuStrip1.Text = "menuStrip1";
             // 
-            // mnuClearHighlights
+            // mnuFile
             // 
-            this.mnuClearHighlights.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
+            this.mnuFile.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuFileNew,
             this.toolStripSeparator2,
             this.mnuFileOpen,
@@ -114,10 +114,10 @@ namespace Controllers
             this.mnuDataFolder,
             this.toolStripSeparator5,
             this.exitToolStripMenuItem});
-            this.mnuClearHighlights.Name = "mnuClearHighlights";
-            this.mnuClearHighlights.Size = new System.Drawing.Size(35, 20);
-            this.mnuClearHighlights.Text = "File";
-            this.mnuClearHighlights.DropDownOpening += new System.EventHandler(this.mnuClearHighlights_DropDownOpening);
+            this.mnuFile.Name = "mnuFile";
+            this.mnuFile.Size = new System.Drawing.Size(35, 20);
+            this.mnuFile.Text = "File";
+            this.mnuFile.DropDownOpening += new System.EventHandler(this.mnuFile_DropDownOpening);
             // 
             // mnuFileNew
             // 
@@ -592,7 +592,7 @@ namespace Controllers
         }
 
         private System.Windows.Forms.MenuStrip menuStrip1;
-        private System.Windows.Forms.ToolStripMenuItem mnuClearHighlights;
+        private System.Windows.Forms.ToolStripMenuItem mnuFile;
         private System.Windows.Forms.ToolStripMenuItem mnuPrint;
         private System.Windows.Forms.ToolStripMenuItem testsToolStripMenuItem;
         private System.Windows.Forms.ToolStripMenuItem mnu;

@@ -3354,7 +3354,7 @@ public partial class frmMain : System.Windows.Forms.Form
             }
         }
 
-        private void mnuClearHighlights_DropDownOpening(object sender, EventArgs e)
+        private void mnuFile_DropDownOpening(object sender, EventArgs e)
         {
             if (m_Dongle.m_DongleNetwork > 0)
             {
