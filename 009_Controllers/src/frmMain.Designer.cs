@@ -51,11 +51,11 @@ namespace Controllers
             this.mnuStartFunction = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuStartDuration = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuStopTest = new System.Windows.Forms.ToolStripMenuItem();
-            this.mnuRestFunctionFlag = new System.Windows.Forms.ToolStripMenuItem();
-            this.mnuRestDurationFlag = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuResetFunctionFlag = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuResetDurationFlag = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuReportGeneral = new System.Windows.Forms.ToolStripMenuItem();
             this.generalToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
-            this.mnuReportTimeing = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuReportTiming = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuReportMode = new System.Windows.Forms.ToolStripMenuItem();
             this.featuresToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuReportFailure = new System.Windows.Forms.ToolStripMenuItem();
@@ -305,8 +305,8 @@ namespace Controllers
             this.mnuStartFunction,
             this.mnuStartDuration,
             this.mnuStopTest,
-            this.mnuRestFunctionFlag,
-            this.mnuRestDurationFlag});
+            this.mnuResetFunctionFlag,
+            this.mnuResetDurationFlag});
             this.mnu.Enabled = false;
             this.mnu.Name = "mnu";
             this.mnu.Size = new System.Drawing.Size(40, 20);
@@ -356,23 +356,23 @@ namespace Controllers
             this.mnuStopTest.Size = new System.Drawing.Size(199, 22);
             this.mnuStopTest.Text = "Stop test";
             // 
-            // mnuRestFunctionFlag
+            // mnuResetFunctionFlag
             // 
-            this.mnuRestFunctionFlag.Name = "mnuRestFunctionFlag";
-            this.mnuRestFunctionFlag.Size = new System.Drawing.Size(199, 22);
-            this.mnuRestFunctionFlag.Text = "Reset function test flag";
+            this.mnuResetFunctionFlag.Name = "mnuResetFunctionFlag";
+            this.mnuResetFunctionFlag.Size = new System.Drawing.Size(199, 22);
+            this.mnuResetFunctionFlag.Text = "Reset function test flag";
             // 
-            // mnuRestDurationFlag
+            // mnuResetDurationFlag
             // 
-            this.mnuRestDurationFlag.Name = "mnuRestDurationFlag";
-            this.mnuRestDurationFlag.Size = new System.Drawing.Size(199, 22);
-            this.mnuRestDurationFlag.Text = "Reset duration test flag";
+            this.mnuResetDurationFlag.Name = "mnuResetDurationFlag";
+            this.mnuResetDurationFlag.Size = new System.Drawing.Size(199, 22);
+            this.mnuResetDurationFlag.Text = "Reset duration test flag";
             // 
             // mnuReportGeneral
             // 
             this.mnuReportGeneral.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.generalToolStripMenuItem,
-            this.mnuReportTimeing,
+            this.mnuReportTiming,
             this.mnuReportMode,
             this.featuresToolStripMenuItem,
             this.mnuReportFailure,
@@ -389,11 +389,11 @@ namespace Controllers
             this.generalToolStripMenuItem.Size = new System.Drawing.Size(171, 22);
             this.generalToolStripMenuItem.Text = "General";
             // 
-            // mnuReportTimeing
+            // mnuReportTiming
             // 
-            this.mnuReportTimeing.Name = "mnuReportTimeing";
-            this.mnuReportTimeing.Size = new System.Drawing.Size(171, 22);
-            this.mnuReportTimeing.Text = "Test Timing";
+            this.mnuReportTiming.Name = "mnuReportTiming";
+            this.mnuReportTiming.Size = new System.Drawing.Size(171, 22);
+            this.mnuReportTiming.Text = "Test Timing";
             // 
             // mnuReportMode
             // 
@@ -603,11 +603,11 @@ namespace Controllers
         private System.Windows.Forms.ToolStripMenuItem mnuStartFunction;
         private System.Windows.Forms.ToolStripMenuItem mnuStartDuration;
         private System.Windows.Forms.ToolStripMenuItem mnuStopTest;
-        private System.Windows.Forms.ToolStripMenuItem mnuRestFunctionFlag;
-        private System.Windows.Forms.ToolStripMenuItem mnuRestDurationFlag;
+        private System.Windows.Forms.ToolStripMenuItem mnuResetFunctionFlag;
+        private System.Windows.Forms.ToolStripMenuItem mnuResetDurationFlag;
         private System.Windows.Forms.ToolStripMenuItem mnuReportGeneral;
         private System.Windows.Forms.ToolStripMenuItem generalToolStripMenuItem;
-        private System.Windows.Forms.ToolStripMenuItem mnuReportTimeing;
+        private System.Windows.Forms.ToolStripMenuItem mnuReportTiming;
         private System.Windows.Forms.ToolStripMenuItem mnuReportMode;
         private System.Windows.Forms.ToolStripMenuItem featuresToolStripMenuItem;
         private System.Windows.Forms.ToolStripMenuItem mnuReportFailure;
