@@ -55,25 +55,25 @@ namespace Controllers
         /// </summary>
         public void PrimeList(int Selection)
         {
-            OPCSupport m_OPCSupport = new OPCSupport();
+            OPCSupport opc = new OPCSupport();
             try
             {
-                m_OPCSupport.Open(m_Path);
-                ArrayList ArrtTemplates = m_OPCSupport.ListTemplates(Selection);
+                opc.Open(m_Path);
+                ArrayList arrTemplates = opc.ListTemplates(Selection);
 
                 lbTemplates.Items.Clear();
-                foreach (EMTemplates emTemplate in ArrtTemplates)
+                foreach (EMTemplates emTemplate in arrTemplates)
                 {
                     // The ID is zero-padded to three digits because Extract and DeleteTemplate
                     // read it back from the first three characters, e.g. ID 7 shows as "007:Name".
                     lbTemplates.Items.Add(emTemplate.ID.ToString("000") + ":" + emTemplate.Name);
                 }
 
-                m_OPCSupport.Close();
+                opc.Close();
             }
             catch (Exception er)
             {
-                m_OPCSupport.Close();
+                opc.Close();
                 MessageBox.Show(er.Message);
             }
 
@@ -99,7 +99,7 @@ namespace Controllers
 
         private void Extract()
         {
-            OPCSupport m_Opc = new OPCSupport();
+            OPCSupport opc = new OPCSupport();
 
             try
             {
@@ -112,21 +112,21 @@ namespace Controllers
 
                     m_ID = int.Parse(m_sTemplate.Substring(0, 3));
 
-                    m_Opc.Open(m_Path);
-                    m_Template = m_Opc.GetTemplate(m_ID);
-                    m_Opc.Close();
+                    opc.Open(m_Path);
+                    m_Template = opc.GetTemplate(m_ID);
+                    opc.Close();
                 }
             }
             catch (Exception er)
             {
-                m_Opc.Close();
+                opc.Close();
                 MessageBox.Show(er.Message);
             }
         }
 
         private void DeleteTemplate()
         {
-            OPCSupport m_Opc = new OPCSupport();
+            OPCSupport opc = new OPCSupport();
 
             try
             {
@@ -141,9 +141,9 @@ namespace Controllers
                     {
                         String Query;
                         Query = "DELETE * FROM Templates WHERE ID = " + m_ID.ToString();
-                        m_Opc.Open(m_Path);
-                        m_Opc.ExecuteSql(Query);
-                        m_Opc.Close();
+                        opc.Open(m_Path);
+                        opc.ExecuteSql(Query);
+                        opc.Close();
 
                         System.Threading.Thread.Sleep(500);
                         RefreshTemplateList();
@@ -152,7 +152,7 @@ namespace Controllers
             }
             catch (Exception er)
             {
-                m_Opc.Close();
+                opc.Close();
                 MessageBox.Show(er.Message);
             }
         }
