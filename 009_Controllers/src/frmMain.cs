@@ -2442,7 +2442,7 @@ public partial class frmMain : System.Windows.Forms.Form
                     nTemplate = dlg.Template;
                     testDate = dlg.TestDate;
                     sNote = dlg.Note;
-                    m_Mode = (DaliUtils.modDALI.EMTestType)dlg.m_Type;
+                    m_Mode = dlg.m_Type;
                     m_FunctionDelay = dlg.Duration;
                     m_CloseAtEnd = dlg.CloseAtEnd;
                     // Written back to the settings only when it changed.
