@@ -1875,9 +1875,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void PrintResult(String sTitle, byte[] bytData)
         {
-            String strTemp = string.Empty;
-            strTemp = sTitle + ":" + bytData[0].ToString("X2") + ":" + bytData[1].ToString("X2") + ":" + bytData[2].ToString("X2");
-            Console.WriteLine(strTemp);
+            Console.WriteLine(sTitle + ":" + bytData[0].ToString("X2") + ":" + bytData[1].ToString("X2") + ":" + bytData[2].ToString("X2"));
         }
 
 
@@ -1886,32 +1884,26 @@ public partial class frmMain : System.Windows.Forms.Form
 
             Console.WriteLine("Start Emergency " + Addr.ToString());
             byte[] retArray;
-            byte bytCmd;
-            bytCmd = START_DURATION_TEST;
             m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
-            m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
+            m_NetDali.DaliSend(2, Addr, false, START_DURATION_TEST, out retArray);
         }
 
         private void ResetEmergencyDurationTest(byte Addr)
         {
             Console.WriteLine("Reset duration test " + Addr.ToString());
             byte[] retArray;
-            byte bytCmd;
 
-            bytCmd = RESET_DURATION_FLAG;
             m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
-            m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
+            m_NetDali.DaliSend(2, Addr, false, RESET_DURATION_FLAG, out retArray);
         }
 
         private void ResetEmergencyFunctionTest(byte Addr)
         {
             Console.WriteLine("Reset function test " + Addr.ToString());
             byte[] retArray;
-            byte bytCmd;
 
-            bytCmd = RESET_FUNCTION_FLAG;
             m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
-            m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
+            m_NetDali.DaliSend(2, Addr, false, RESET_FUNCTION_FLAG, out retArray);
         }
 
         private bool ExtendedQuery(byte bytAddress, byte bytDeviceType, byte bytCmd, out byte returnByte)
@@ -2079,7 +2071,6 @@ public partial class frmMain : System.Windows.Forms.Form
             byte Loop = 0;
             byte Addr = 0;
             byte[] retArray;
-            byte bytCmd;
             ListViewItem item;
 
             // Each tick sends STOP_TEST to one more row, one row per 5 s tick. If the connection
@@ -2099,9 +2090,8 @@ public partial class frmMain : System.Windows.Forms.Form
                         return;
                     }
                 }
-                bytCmd = STOP_TEST;
                 m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
-                m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
+                m_NetDali.DaliSend(2, Addr, false, STOP_TEST, out retArray);
             }
             else
             {
@@ -2154,43 +2144,36 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void DALI_Identify()
         {
-            byte bytCmd = 0xF0;    // 240
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(0xF0);    // 240
         }
  
         private void DALI_StopTest()
         {
-            byte bytCmd = STOP_TEST;    // 229
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(STOP_TEST);    // 229
         }
 
         private void DALI_StartDuration()
         {
-            byte bytCmd = START_DURATION_TEST;    // 228
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(START_DURATION_TEST);    // 228
         }
 
         private void DALI_StartFunction()
         {
-            byte bytCmd = 0xE3;  // 227
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(0xE3);  // 227
         }
 
         private void DALI_Reset()
         {
-            byte bytCmd = 0xE0;    // 224
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(0xE0);    // 224
         }
         private void DALI_ResetFunctionFlag()
         {
-            byte bytCmd = RESET_FUNCTION_FLAG;    // 230
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(RESET_FUNCTION_FLAG);    // 230
         }
 
         private void DALI_ResetDurationFlag()
         {
-            byte bytCmd = RESET_DURATION_FLAG;    // 231
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(RESET_DURATION_FLAG);    // 231
         }
 
         private void mnuStopAll_Click(object sender, EventArgs e)
