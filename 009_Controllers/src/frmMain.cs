@@ -1594,10 +1594,9 @@ public partial class frmMain : System.Windows.Forms.Form
                         // "0" never equals a real address, so the next row always tries a fresh
                         // connection.
                         m_NetDali.IPAddress = "0";
-                        String sResult1 = "Comms error";
                         sCondition = "ERROR";
 
-                        SetListviewText(item, sResult1, sDate, sCondition);
+                        SetListviewText(item, "Comms error", sDate, sCondition);
                         DebugTime(Addr.ToString("00") + ":Out ballast scan IP fail ");
                         return;
                     }
@@ -1629,10 +1628,9 @@ public partial class frmMain : System.Windows.Forms.Form
                 {
                     if (nAnswer != 0x01)
                     {
-                        String sResult1 = "Dali Ballast";
                         sCondition = "ERROR";
 
-                        SetListviewText(item, sResult1, sDate, sCondition);
+                        SetListviewText(item, "Dali Ballast", sDate, sCondition);
                         DebugTime(Addr.ToString("00") + ":Out ballast scan ballast ");
                         return;
                     }
@@ -1652,10 +1650,9 @@ public partial class frmMain : System.Windows.Forms.Form
 
                     if (!bConnected)
                     {
-                        String sResult1 = "Comms error";
                         sCondition = "ERROR";
 
-                        SetListviewText(item, sResult1, sDate, sCondition);
+                        SetListviewText(item, "Comms error", sDate, sCondition);
                         DebugTime(Addr.ToString("00") + ":Out ballast scan comms ");
                         return;
                     }
