@@ -2852,9 +2852,9 @@ public partial class frmMain : System.Windows.Forms.Form
             // Default Report
             dlgReport dlg = new dlgReport();
 
-            dlgListTests dlgTest = new dlgListTests();
-            dlgTest.m_ListOnly = true;
-            dlgTest.Prime(m_StoreDB,this);
+            dlgListTests dlgTests = new dlgListTests();
+            dlgTests.m_ListOnly = true;
+            dlgTests.Prime(m_StoreDB,this);
             dlg.Prime(MonReportType.REPORT_ALL_ERRORS,ID);
             dlg.ShowDialog();
  
@@ -3088,9 +3088,9 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void mnuTests_Click(object sender, EventArgs e)
         {
-            dlgListTests dlgTest = new dlgListTests();
-            dlgTest.Prime(m_StoreDB, this);
-            dlgTest.ShowDialog();        
+            dlgListTests dlgTests = new dlgListTests();
+            dlgTests.Prime(m_StoreDB, this);
+            dlgTests.ShowDialog();        
         }
 
         private void mnuJustPoll_Click(object sender, EventArgs e)
