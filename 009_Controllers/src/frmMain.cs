@@ -1289,7 +1289,7 @@ public partial class frmMain : System.Windows.Forms.Form
             return bStillGoing;
         }
 
-        private bool IsTestInprogress(byte Status)
+        private bool IsTestInProgress(byte Status)
         {
             bool bValue = false;
             bool bFunction = false;
@@ -1323,7 +1323,7 @@ public partial class frmMain : System.Windows.Forms.Form
         }
 
         /// <summary>
-        /// Tests the same bits as IsTestInprogress. DoScanBallast applies it to both the emergency
+        /// Tests the same bits as IsTestInProgress. DoScanBallast applies it to both the emergency
         /// status byte and the failure status byte.
         /// </summary>
         private bool IsTestPending(byte Status)
@@ -1660,7 +1660,7 @@ public partial class frmMain : System.Windows.Forms.Form
                     // Emergency mode
 
                     nAnswer = FilterEmergencyMode(nAnswer);
-                    if (IsTestInprogress(nAnswer))
+                    if (IsTestInProgress(nAnswer))
                     {
                         // Remembered so that a later poll, finding the test no longer running,
                         // evaluates its outcome.
@@ -1673,7 +1673,7 @@ public partial class frmMain : System.Windows.Forms.Form
                     // We only look at status if either its in complete or pending status
 
                     bFail = IsTestPending(nEmgStatus);
-                    bInProgress = IsTestInprogress(nAnswer);
+                    bInProgress = IsTestInProgress(nAnswer);
                     // && binds tighter than ||, so this reads as three cases: (not running now,
                     // but marked in progress earlier), or poll-only, or (pending bit set and not
                     // running). Only in those cases are the status and failure bytes reported.
