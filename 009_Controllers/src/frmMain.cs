@@ -450,7 +450,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void GetDetails()
         {
-            int nInt;
+            int nControllerID;
             String strData;
             OleDbDataReader oleDRec;
 
@@ -469,8 +469,8 @@ public partial class frmMain : System.Windows.Forms.Form
                 // Only the first Project row is read. AltSiteID is the key used to look up the
                 // controller.
                 oleDRec.Read();
-                nInt = oleDRec.GetInt32(0);
-                m_Controller = m_DaliHome.GetController(nInt);
+                nControllerID = oleDRec.GetInt32(0);
+                m_Controller = m_DaliHome.GetController(nControllerID);
                 if (m_Controller != null)
                 {
                     if (oleDRec.IsDBNull(1))
@@ -511,7 +511,7 @@ public partial class frmMain : System.Windows.Forms.Form
                         m_Controller.DB = oleDRec.GetString(5);
                     }
                     m_Controller.SiteCode = oleDRec.GetInt32(6);
-                    m_Controller.ControllerID = nInt;
+                    m_Controller.ControllerID = nControllerID;
                     m_Controller.Database = m_Database;
                 }
             }
