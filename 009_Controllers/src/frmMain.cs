@@ -976,7 +976,6 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void PrimeBank(bool bController, byte nBank, string sData,byte Addr)
         {
-            String strTemp;
             int nPointer = 0;
 
             // Bank n fills m_Ballasts[n*16] to [n*16+15]. With controller data each ballast takes
@@ -987,8 +986,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (bController)
                 {
-                    strTemp = sData.Substring(nPointer, 6);
-                    m_Ballasts[nIncr].Prime(strTemp);
+                    m_Ballasts[nIncr].Prime(sData.Substring(nPointer, 6));
                     nPointer += 6;
                 }
                 m_Ballasts[nIncr].Controller = bController;
