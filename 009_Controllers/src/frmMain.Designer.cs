@@ -43,7 +43,7 @@ namespace Controllers
             this.mnuJustPoll = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuStopAll = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuPollingStop = new System.Windows.Forms.ToolStripMenuItem();
-            this.mnu = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuControl = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuIdentify = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuReset = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuInhibit = new System.Windows.Forms.ToolStripMenuItem();
@@ -92,7 +92,7 @@ namespace Controllers
             this.mnuFile,
             this.testsToolStripMenuItem,
             this.helpToolStripMenuItem,
-            this.mnu,
+            this.mnuControl,
             this.mnuReportGeneral});
             this.menuStrip1.Location = new System.Drawing.Point(0, 0);
             this.menuStrip1.Name = "menuStrip1";
@@ -295,9 +295,9 @@ namespace Controllers
             this.mnuPollingStop.Text = "Stop Polling";
             this.mnuPollingStop.Click += new System.EventHandler(this.mnuPollingStop_Click);
             // 
-            // mnu
+            // mnuControl
             // 
-            this.mnu.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
+            this.mnuControl.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuIdentify,
             this.mnuReset,
             this.mnuInhibit,
@@ -307,12 +307,12 @@ namespace Controllers
             this.mnuStopTest,
             this.mnuResetFunctionFlag,
             this.mnuResetDurationFlag});
-            this.mnu.Enabled = false;
-            this.mnu.Name = "mnu";
-            this.mnu.Size = new System.Drawing.Size(40, 20);
-            this.mnu.Text = "Help";
-            this.mnu.Visible = false;
-            this.mnu.Click += new System.EventHandler(this.controlToolStripMenuItem_Click);
+            this.mnuControl.Enabled = false;
+            this.mnuControl.Name = "mnuControl";
+            this.mnuControl.Size = new System.Drawing.Size(40, 20);
+            this.mnuControl.Text = "Help";
+            this.mnuControl.Visible = false;
+            this.mnuControl.Click += new System.EventHandler(this.controlToolStripMenuItem_Click);
             // 
             // mnuIdentify
             // 
@@ -595,7 +595,7 @@ namespace Controllers
         private System.Windows.Forms.ToolStripMenuItem mnuFile;
         private System.Windows.Forms.ToolStripMenuItem mnuPrint;
         private System.Windows.Forms.ToolStripMenuItem testsToolStripMenuItem;
-        private System.Windows.Forms.ToolStripMenuItem mnu;
+        private System.Windows.Forms.ToolStripMenuItem mnuControl;
         private System.Windows.Forms.ToolStripMenuItem mnuIdentify;
         private System.Windows.Forms.ToolStripMenuItem mnuReset;
         private System.Windows.Forms.ToolStripMenuItem mnuInhibit;

@@ -2862,15 +2862,15 @@ public partial class frmMain : System.Windows.Forms.Form
         {
             if (lvwDevices.SelectedItems.Count < 1)
             {
-                mnu.Enabled = false;
+                mnuControl.Enabled = false;
                 return;
             }
-            mnu.Enabled = true;
+            mnuControl.Enabled = true;
         }
 
         private void lvwDevices_Click(object sender, EventArgs e)
         {
-            mnu.Enabled = true;
+            mnuControl.Enabled = true;
         }
 
         private void mnuImport_Click(object sender, EventArgs e)
