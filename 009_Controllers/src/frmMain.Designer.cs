@@ -18,7 +18,7 @@ namespace Controllers
             this.components = new System.ComponentModel.Container();
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(frmMain));
             this.menuStrip1 = new System.Windows.Forms.MenuStrip();
-            this.mnuClearHighlights = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuFile = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuFileNew = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuFileNewTemplate = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuFileNewTest = new System.Windows.Forms.ToolStripMenuItem();
@@ -43,7 +43,7 @@ namespace Controllers
             this.mnuJustPoll = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuStopAll = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuPollingStop = new System.Windows.Forms.ToolStripMenuItem();
-            this.mnu = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuControl = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuIdentify = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuReset = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuInhibit = new System.Windows.Forms.ToolStripMenuItem();
@@ -51,11 +51,11 @@ namespace Controllers
             this.mnuStartFunction = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuStartDuration = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuStopTest = new System.Windows.Forms.ToolStripMenuItem();
-            this.mnuRestFunctionFlag = new System.Windows.Forms.ToolStripMenuItem();
-            this.mnuRestDurationFlag = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuResetFunctionFlag = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuResetDurationFlag = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuReportGeneral = new System.Windows.Forms.ToolStripMenuItem();
             this.generalToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
-            this.mnuReportTimeing = new System.Windows.Forms.ToolStripMenuItem();
+            this.mnuReportTiming = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuReportMode = new System.Windows.Forms.ToolStripMenuItem();
             this.featuresToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
             this.mnuReportFailure = new System.Windows.Forms.ToolStripMenuItem();
@@ -89,10 +89,10 @@ namespace Controllers
             // menuStrip1
             // 
             this.menuStrip1.Items.AddRange(new System.Windows.Forms.ToolStripItem[] {
-            this.mnuClearHighlights,
+            this.mnuFile,
             this.testsToolStripMenuItem,
             this.helpToolStripMenuItem,
-            this.mnu,
+            this.mnuControl,
             this.mnuReportGeneral});
             this.menuStrip1.Location = new System.Drawing.Point(0, 0);
             this.menuStrip1.Name = "menuStrip1";
@@ -100,9 +100,9 @@ namespace Controllers
             this.menuStrip1.TabIndex = 4;
             this.menuStrip1.Text = "menuStrip1";
             // 
-            // mnuClearHighlights
+            // mnuFile
             // 
-            this.mnuClearHighlights.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
+            this.mnuFile.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuFileNew,
             this.toolStripSeparator2,
             this.mnuFileOpen,
@@ -114,10 +114,10 @@ namespace Controllers
             this.mnuDataFolder,
             this.toolStripSeparator5,
             this.exitToolStripMenuItem});
-            this.mnuClearHighlights.Name = "mnuClearHighlights";
-            this.mnuClearHighlights.Size = new System.Drawing.Size(35, 20);
-            this.mnuClearHighlights.Text = "File";
-            this.mnuClearHighlights.DropDownOpening += new System.EventHandler(this.mnuClearHighlights_DropDownOpening);
+            this.mnuFile.Name = "mnuFile";
+            this.mnuFile.Size = new System.Drawing.Size(35, 20);
+            this.mnuFile.Text = "File";
+            this.mnuFile.DropDownOpening += new System.EventHandler(this.mnuFile_DropDownOpening);
             // 
             // mnuFileNew
             // 
@@ -295,9 +295,9 @@ namespace Controllers
             this.mnuPollingStop.Text = "Stop Polling";
             this.mnuPollingStop.Click += new System.EventHandler(this.mnuPollingStop_Click);
             // 
-            // mnu
+            // mnuControl
             // 
-            this.mnu.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
+            this.mnuControl.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuIdentify,
             this.mnuReset,
             this.mnuInhibit,
@@ -305,14 +305,14 @@ namespace Controllers
             this.mnuStartFunction,
             this.mnuStartDuration,
             this.mnuStopTest,
-            this.mnuRestFunctionFlag,
-            this.mnuRestDurationFlag});
-            this.mnu.Enabled = false;
-            this.mnu.Name = "mnu";
-            this.mnu.Size = new System.Drawing.Size(40, 20);
-            this.mnu.Text = "Help";
-            this.mnu.Visible = false;
-            this.mnu.Click += new System.EventHandler(this.controlToolStripMenuItem_Click);
+            this.mnuResetFunctionFlag,
+            this.mnuResetDurationFlag});
+            this.mnuControl.Enabled = false;
+            this.mnuControl.Name = "mnuControl";
+            this.mnuControl.Size = new System.Drawing.Size(40, 20);
+            this.mnuControl.Text = "Help";
+            this.mnuControl.Visible = false;
+            this.mnuControl.Click += new System.EventHandler(this.controlToolStripMenuItem_Click);
             // 
             // mnuIdentify
             // 
@@ -356,23 +356,23 @@ namespace Controllers
             this.mnuStopTest.Size = new System.Drawing.Size(199, 22);
             this.mnuStopTest.Text = "Stop test";
             // 
-            // mnuRestFunctionFlag
+            // mnuResetFunctionFlag
             // 
-            this.mnuRestFunctionFlag.Name = "mnuRestFunctionFlag";
-            this.mnuRestFunctionFlag.Size = new System.Drawing.Size(199, 22);
-            this.mnuRestFunctionFlag.Text = "Reset function test flag";
+            this.mnuResetFunctionFlag.Name = "mnuResetFunctionFlag";
+            this.mnuResetFunctionFlag.Size = new System.Drawing.Size(199, 22);
+            this.mnuResetFunctionFlag.Text = "Reset function test flag";
             // 
-            // mnuRestDurationFlag
+            // mnuResetDurationFlag
             // 
-            this.mnuRestDurationFlag.Name = "mnuRestDurationFlag";
-            this.mnuRestDurationFlag.Size = new System.Drawing.Size(199, 22);
-            this.mnuRestDurationFlag.Text = "Reset duration test flag";
+            this.mnuResetDurationFlag.Name = "mnuResetDurationFlag";
+            this.mnuResetDurationFlag.Size = new System.Drawing.Size(199, 22);
+            this.mnuResetDurationFlag.Text = "Reset duration test flag";
             // 
             // mnuReportGeneral
             // 
             this.mnuReportGeneral.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.generalToolStripMenuItem,
-            this.mnuReportTimeing,
+            this.mnuReportTiming,
             this.mnuReportMode,
             this.featuresToolStripMenuItem,
             this.mnuReportFailure,
@@ -389,11 +389,11 @@ namespace Controllers
             this.generalToolStripMenuItem.Size = new System.Drawing.Size(171, 22);
             this.generalToolStripMenuItem.Text = "General";
             // 
-            // mnuReportTimeing
+            // mnuReportTiming
             // 
-            this.mnuReportTimeing.Name = "mnuReportTimeing";
-            this.mnuReportTimeing.Size = new System.Drawing.Size(171, 22);
-            this.mnuReportTimeing.Text = "Test Timing";
+            this.mnuReportTiming.Name = "mnuReportTiming";
+            this.mnuReportTiming.Size = new System.Drawing.Size(171, 22);
+            this.mnuReportTiming.Text = "Test Timing";
             // 
             // mnuReportMode
             // 
@@ -592,10 +592,10 @@ namespace Controllers
         }
 
         private System.Windows.Forms.MenuStrip menuStrip1;
-        private System.Windows.Forms.ToolStripMenuItem mnuClearHighlights;
+        private System.Windows.Forms.ToolStripMenuItem mnuFile;
         private System.Windows.Forms.ToolStripMenuItem mnuPrint;
         private System.Windows.Forms.ToolStripMenuItem testsToolStripMenuItem;
-        private System.Windows.Forms.ToolStripMenuItem mnu;
+        private System.Windows.Forms.ToolStripMenuItem mnuControl;
         private System.Windows.Forms.ToolStripMenuItem mnuIdentify;
         private System.Windows.Forms.ToolStripMenuItem mnuReset;
         private System.Windows.Forms.ToolStripMenuItem mnuInhibit;
@@ -603,11 +603,11 @@ namespace Controllers
         private System.Windows.Forms.ToolStripMenuItem mnuStartFunction;
         private System.Windows.Forms.ToolStripMenuItem mnuStartDuration;
         private System.Windows.Forms.ToolStripMenuItem mnuStopTest;
-        private System.Windows.Forms.ToolStripMenuItem mnuRestFunctionFlag;
-        private System.Windows.Forms.ToolStripMenuItem mnuRestDurationFlag;
+        private System.Windows.Forms.ToolStripMenuItem mnuResetFunctionFlag;
+        private System.Windows.Forms.ToolStripMenuItem mnuResetDurationFlag;
         private System.Windows.Forms.ToolStripMenuItem mnuReportGeneral;
         private System.Windows.Forms.ToolStripMenuItem generalToolStripMenuItem;
-        private System.Windows.Forms.ToolStripMenuItem mnuReportTimeing;
+        private System.Windows.Forms.ToolStripMenuItem mnuReportTiming;
         private System.Windows.Forms.ToolStripMenuItem mnuReportMode;
         private System.Windows.Forms.ToolStripMenuItem featuresToolStripMenuItem;
         private System.Windows.Forms.ToolStripMenuItem mnuReportFailure;

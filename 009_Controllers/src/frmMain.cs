@@ -66,7 +66,7 @@ public partial class frmMain : System.Windows.Forms.Form
         private bool[] m_Bank = new bool[16];
         private DaliItem[] m_Ballasts = new DaliItem[129];
         /// <summary>
-        /// Indexed by GetType with values 0..4.
+        /// Indexed by GetNVType with values 0..4.
         /// </summary>
         private string[] m_NVType = new string[5] { "Point", "Light Sensor", "Sequence", "Group", "Ethernet (UDP)" };
         private string[] m_ProfileType = new string[] { "No Change", "Maint", "Action", "Toggle", "Advanced", "Dimmer", "Light Level", "Disabled","-" };
@@ -238,7 +238,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
         // Conversions
 
-        private string GetType(byte Value)
+        private string GetNVType(byte Value)
         {
             // Values 0..4 index m_NVType and others give "Null". A byte is never negative, so only
             // the upper bound matters.
@@ -450,7 +450,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void GetDetails()
         {
-            int nInt;
+            int nControllerID;
             String strData;
             OleDbDataReader oleDRec;
 
@@ -469,8 +469,8 @@ public partial class frmMain : System.Windows.Forms.Form
                 // Only the first Project row is read. AltSiteID is the key used to look up the
                 // controller.
                 oleDRec.Read();
-                nInt = oleDRec.GetInt32(0);
-                m_Controller = m_DaliHome.GetController(nInt);
+                nControllerID = oleDRec.GetInt32(0);
+                m_Controller = m_DaliHome.GetController(nControllerID);
                 if (m_Controller != null)
                 {
                     if (oleDRec.IsDBNull(1))
@@ -484,20 +484,20 @@ public partial class frmMain : System.Windows.Forms.Form
 
                     if (oleDRec.IsDBNull(2))
                     {
-                        m_Controller.Getloop(0).m_Description = String.Empty;
+                        m_Controller.GetLoop(0).m_Description = String.Empty;
                     }
                     else
                     {
-                        m_Controller.Getloop(0).m_Description = oleDRec.GetString(2);
+                        m_Controller.GetLoop(0).m_Description = oleDRec.GetString(2);
                     }
 
                     if (oleDRec.IsDBNull(3))
                     {
-                        m_Controller.Getloop(1).m_Description = String.Empty;
+                        m_Controller.GetLoop(1).m_Description = String.Empty;
                     }
                     else
                     {
-                        m_Controller.Getloop(1).m_Description = oleDRec.GetString(3);
+                        m_Controller.GetLoop(1).m_Description = oleDRec.GetString(3);
                     }
 
                     // Project levels are stored offset by 20. Example: stored 23 gives Level 3.
@@ -511,7 +511,7 @@ public partial class frmMain : System.Windows.Forms.Form
                         m_Controller.DB = oleDRec.GetString(5);
                     }
                     m_Controller.SiteCode = oleDRec.GetInt32(6);
-                    m_Controller.ControllerID = nInt;
+                    m_Controller.ControllerID = nControllerID;
                     m_Controller.Database = m_Database;
                 }
             }
@@ -696,10 +696,10 @@ public partial class frmMain : System.Windows.Forms.Form
             byte[] retArray;
             uint nRetVal;
             bool bResponse = false;
-            bool bDone = true;
+            bool bRetry = true;
             returnByte = 0;
 
-            for (int i = 0; bDone && i < 3; i++)
+            for (int i = 0; bRetry && i < 3; i++)
             {
                 // Up to three sends. The loop ends at the first three-byte reply whose first byte
                 // has bit 0 set, and the second byte of that reply is the answer.
@@ -714,7 +714,7 @@ public partial class frmMain : System.Windows.Forms.Form
                     {
                         returnByte = retArray[1];
                         bResponse = true;
-                        bDone = false;
+                        bRetry = false;
                     }
                 }
             }
@@ -781,7 +781,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 // Column 9 is COL_DATE.
                 Item.SubItems[COL_STATUS].Text = sStatus;
-                Item.SubItems[9].Text = sDate;
+                Item.SubItems[COL_DATE].Text = sDate;
                 Item.SubItems[COL_CONDITION].Text = sCondition;
             }
         }
@@ -916,10 +916,10 @@ public partial class frmMain : System.Windows.Forms.Form
 
             try
             {
-                DaliController m_Controller = (DaliController)Item.Tag;
-                sIP = m_Controller.IPAddress;
-                Panel = int.Parse(Item.SubItems[1].Text);
-                string sBallastAddr = Item.SubItems[5].Text;
+                DaliController controller = (DaliController)Item.Tag;
+                sIP = controller.IPAddress;
+                Panel = int.Parse(Item.SubItems[COL_CONTROLLERID].Text);
+                string sBallastAddr = Item.SubItems[COL_DEVICECODE].Text;
                 // The device code carries the loop and the address. A "PA" prefix means loop 0 and
                 // any other two-character prefix means loop 1; the digits after the prefix are the
                 // address. Example: "PA12" gives Loop 0, Addr 12. If parsing fails, the outputs
@@ -976,7 +976,6 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void PrimeBank(bool bController, byte nBank, string sData,byte Addr)
         {
-            String strTemp;
             int nPointer = 0;
 
             // Bank n fills m_Ballasts[n*16] to [n*16+15]. With controller data each ballast takes
@@ -987,8 +986,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (bController)
                 {
-                    strTemp = sData.Substring(nPointer, 6);
-                    m_Ballasts[nIncr].Prime(strTemp);
+                    m_Ballasts[nIncr].Prime(sData.Substring(nPointer, 6));
                     nPointer += 6;
                 }
                 m_Ballasts[nIncr].Controller = bController;
@@ -1035,7 +1033,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 Thread.Sleep(5000);
                 // Needed
-                object m_Lock = new object();
+                object oLock = new object();
                 while (bRun)
                 {
                     try
@@ -1060,13 +1058,13 @@ public partial class frmMain : System.Windows.Forms.Form
                             {
                                 case EMTestState.EMSTATE_START:
                                     ModeText("Test initialising");
-                                    lock (m_Lock)
+                                    lock (oLock)
                                     {
                                         DoStartEmergencyTest();
                                     }
                                     break;
                                 case EMTestState.EMSTATE_POLL1:
-                                    lock (m_Lock)
+                                    lock (oLock)
                                     {
                                         DoScanBallast();
                                     }
@@ -1082,7 +1080,7 @@ public partial class frmMain : System.Windows.Forms.Form
                                     DoEmergencyWait();
                                     break;
                                 case EMTestState.EMSTATE_POLL2:
-                                    lock (m_Lock)
+                                    lock (oLock)
                                     {
                                         DoScanBallast();
                                     }
@@ -1146,7 +1144,7 @@ public partial class frmMain : System.Windows.Forms.Form
             string sCondition;
 
             ListViewItem item;
-            byte nIncr=0;
+            byte nDevice=0;
             bool bConnected;
             bool bStillGoing=true;
             if (GetNextAddress(out item, out strIP, out nPanel, out Loop, out Addr))
@@ -1154,7 +1152,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 // Got the next address to poll
 
                 bConnected = true;
-                GetBank(Loop, Addr, out m_BankPos, out nIncr);
+                GetBank(Loop, Addr, out m_BankPos, out nDevice);
                 FileText(strIP + " PanelID:" + nPanel.ToString() + " Loop:" + Loop.ToString() + " Addr:" + Addr.ToString());
 
                 // Check for a new IP address, or no connection
@@ -1206,7 +1204,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
                 // Good data?
 
-                if (m_Ballasts[nIncr].Controller == false || bConnected == false)
+                if (m_Ballasts[nDevice].Controller == false || bConnected == false)
                 {
                         // A failed bank read or no connection marks the row Offline and sets up a
                         // rescan.
@@ -1224,11 +1222,11 @@ public partial class frmMain : System.Windows.Forms.Form
                             m_GlobalErrors++;
                         }
                 }
-                else if (m_Ballasts[nIncr].Com > 0)
+                else if (m_Ballasts[nDevice].Com > 0)
                 {
                     // Com bit 2 means the status is unknown. Any other nonzero value is a comms
                     // error.
-                    if ((m_Ballasts[nIncr].Com & 2) == 2)
+                    if ((m_Ballasts[nDevice].Com & 2) == 2)
                     {
                         sResult = "Status Unknown";
                     }
@@ -1246,7 +1244,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 }
                 else
                 {
-                    byte Status = m_Ballasts[nIncr].Status;
+                    byte Status = m_Ballasts[nDevice].Status;
                     {
                         sResult = m_modDali.StatusText(Status);
                     }
@@ -1289,11 +1287,11 @@ public partial class frmMain : System.Windows.Forms.Form
             return bStillGoing;
         }
 
-        private bool IsTestInprogress(byte Status)
+        private bool IsTestInProgress(byte Status)
         {
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
             // Bit 32 of the emergency mode marks a running duration test and bit 16 a running
             // function test. Only the bit for m_Mode counts, so status and open modes always give
@@ -1302,7 +1300,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
                 {
-                    bEmergency = true;
+                    bDuration = true;
                 }
             }
 
@@ -1310,11 +1308,11 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
                 {
-                    bDuration = true;
+                    bFunction = true;
                 }
             }
 
-            if (bEmergency || bDuration) 
+            if (bDuration || bFunction) 
             {
                 bValue = true;
             }
@@ -1323,21 +1321,21 @@ public partial class frmMain : System.Windows.Forms.Form
         }
 
         /// <summary>
-        /// Tests the same bits as IsTestInprogress. DoScanBallast applies it to both the emergency
+        /// Tests the same bits as IsTestInProgress. DoScanBallast applies it to both the emergency
         /// status byte and the failure status byte.
         /// </summary>
         private bool IsTestPending(byte Status)
         {
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
 
             if ((Status & 32) == 32)
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
                 {
-                    bEmergency = true;
+                    bDuration = true;
                 }
             }
 
@@ -1345,11 +1343,11 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
                 {
-                    bDuration = true;
+                    bFunction = true;
                 }
             }
 
-            if (bEmergency || bDuration)
+            if (bDuration || bFunction)
             {
                 bValue = true;
             }
@@ -1360,29 +1358,29 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private bool IsTestPendingRetrieve(byte Addr)
         {
-            byte n1;
+            byte nStatus;
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
-            bValue = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_STATUS, out n1);
-            if ((n1 & 32) == 32)
+            bValue = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_STATUS, out nStatus);
+            if ((nStatus & 32) == 32)
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
-                {
-                    bEmergency = true;
-                }
-            }
-
-            if ((n1 & 16) == 16)
-            {
-                if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
                 {
                     bDuration = true;
                 }
             }
 
-            if (bEmergency || bDuration)
+            if ((nStatus & 16) == 16)
+            {
+                if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
+                {
+                    bFunction = true;
+                }
+            }
+
+            if (bDuration || bFunction)
             {
                 bValue = true;
             }
@@ -1392,8 +1390,8 @@ public partial class frmMain : System.Windows.Forms.Form
         private bool IsTestComplete(byte Status)
         {
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
             // Bit 4 marks a finished duration test and bit 2 a finished function test, taken only
             // for the current mode.
@@ -1401,7 +1399,7 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
                 {
-                    bEmergency = true;
+                    bDuration = true;
                 }
             }
 
@@ -1409,11 +1407,11 @@ public partial class frmMain : System.Windows.Forms.Form
             {
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
                 {
-                    bDuration = true;
+                    bFunction = true;
                 }
             }
 
-            if (bEmergency || bDuration)
+            if (bDuration || bFunction)
             {
                 bValue = true;
             }
@@ -1424,8 +1422,8 @@ public partial class frmMain : System.Windows.Forms.Form
         private bool IsTestFailed(byte Status)
         {
             bool bValue = false;
+            bool bFunction = false;
             bool bDuration = false;
-            bool bEmergency = false;
 
             // Bit 128 is a duration failure and bit 64 a function failure. Open mode accepts
             // either one.
@@ -1436,7 +1434,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION ||
                     m_Mode == DaliUtils.modDALI.EMTestType.TEST_OPEN)
                 {
-                    bEmergency = true;
+                    bDuration = true;
                 }
             }
             if ((Status & 64) == 64)
@@ -1446,7 +1444,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION ||
                     m_Mode == DaliUtils.modDALI.EMTestType.TEST_OPEN)
                 {
-                    bDuration = true;
+                    bFunction = true;
                 }
             }
 
@@ -1456,7 +1454,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
             if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_OPEN)
             {
-                if (bEmergency || bDuration)
+                if (bDuration || bFunction)
                 {
                     bValue = true;
                 }
@@ -1464,14 +1462,14 @@ public partial class frmMain : System.Windows.Forms.Form
             }
             else if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION)
             {
-                if (bEmergency)
+                if (bDuration)
                 {
                     bValue = true;
                 }
             }
             else if (m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION)
             {
-                if (bDuration)
+                if (bFunction)
                 {
                     bValue = true;
                 }
@@ -1548,10 +1546,10 @@ public partial class frmMain : System.Windows.Forms.Form
             byte Loop = 0;
             byte Addr = 0;
             bool bConnected = false;
-            byte n1 = 0;
-            byte n2 = 0;
-            byte n3 = 0;
-            byte n4 = 0;
+            byte nAnswer = 0;
+            byte nDurationTime = 0;
+            byte nEmgStatus = 0;
+            byte nFailureStatus = 0;
             bool bInProgress = false;
             string sResult = string.Empty;
             string sValue;
@@ -1594,10 +1592,9 @@ public partial class frmMain : System.Windows.Forms.Form
                         // "0" never equals a real address, so the next row always tries a fresh
                         // connection.
                         m_NetDali.IPAddress = "0";
-                        String sResult1 = "Comms error";
                         sCondition = "ERROR";
 
-                        SetListviewText(item, sResult1, sDate, sCondition);
+                        SetListviewText(item, "Comms error", sDate, sCondition);
                         DebugTime(Addr.ToString("00") + ":Out ballast scan IP fail ");
                         return;
                     }
@@ -1609,8 +1606,8 @@ public partial class frmMain : System.Windows.Forms.Form
                     // Up to three rounds of BallastQuery, each with up to three sends, with 2 s
                     // between failed rounds. Setting iLoop to 100 ends the loop on the first reply
                     // of 1. Only device type 1 goes on to the emergency queries.
-                    bConnected = BallastQuery(Addr, QUERY_DEVICE_TYPE, out n1);
-                    if (bConnected && n1 == 0x01)
+                    bConnected = BallastQuery(Addr, QUERY_DEVICE_TYPE, out nAnswer);
+                    if (bConnected && nAnswer == 0x01)
                     {
                         iLoop = 100;
                     }
@@ -1627,56 +1624,54 @@ public partial class frmMain : System.Windows.Forms.Form
                 }
                 else
                 {
-                    if (n1 != 0x01)
+                    if (nAnswer != 0x01)
                     {
-                        String sResult1 = "Dali Ballast";
                         sCondition = "ERROR";
 
-                        SetListviewText(item, sResult1, sDate, sCondition);
+                        SetListviewText(item, "Dali Ballast", sDate, sCondition);
                         DebugTime(Addr.ToString("00") + ":Out ballast scan ballast ");
                         return;
                     }
 
                     // Query the device
-                    bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out n1);
+                    bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out nAnswer);
                     if (bConnected)
                     {
                         Thread.Sleep(100);
-                        bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_STATUS, out n3);
+                        bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_STATUS, out nEmgStatus);
                     }
                     if (bConnected)
                     {
                         Thread.Sleep(100);
-                        bConnected = ExtendedQuery(Addr, 1, QUERY_FAILURE_STATUS, out n4);
+                        bConnected = ExtendedQuery(Addr, 1, QUERY_FAILURE_STATUS, out nFailureStatus);
                     }
 
                     if (!bConnected)
                     {
-                        String sResult1 = "Comms error";
                         sCondition = "ERROR";
 
-                        SetListviewText(item, sResult1, sDate, sCondition);
+                        SetListviewText(item, "Comms error", sDate, sCondition);
                         DebugTime(Addr.ToString("00") + ":Out ballast scan comms ");
                         return;
                     }
 
                     // Emergency mode
 
-                    n1 = FilterEmergencyMode(n1);
-                    if (IsTestInprogress(n1))
+                    nAnswer = FilterEmergencyMode(nAnswer);
+                    if (IsTestInProgress(nAnswer))
                     {
                         // Remembered so that a later poll, finding the test no longer running,
                         // evaluates its outcome.
                         m_DaliHome.SetInProgress(nPanel, Loop, Addr, true);
                     }
 
-                    sResult = m_modDali.EmgModeText(n1);
+                    sResult = m_modDali.EmgModeText(nAnswer);
                     Thread.Sleep(100);
 
                     // We only look at status if either its in complete or pending status
 
-                    bFail = IsTestPending(n3);
-                    bInProgress = IsTestInprogress(n1);
+                    bFail = IsTestPending(nEmgStatus);
+                    bInProgress = IsTestInProgress(nAnswer);
                     // && binds tighter than ||, so this reads as three cases: (not running now,
                     // but marked in progress earlier), or poll-only, or (pending bit set and not
                     // running). Only in those cases are the status and failure bytes reported.
@@ -1687,8 +1682,8 @@ public partial class frmMain : System.Windows.Forms.Form
                         // What type of test running?
                         // Emergency or Duration?
 
-                        n3 = FilterEmergencyStatus(n3);
-                        sValue = m_modDali.EmergencyStatusText(n3);
+                        nEmgStatus = FilterEmergencyStatus(nEmgStatus);
+                        sValue = m_modDali.EmergencyStatusText(nEmgStatus);
                         if (sResult.Length > 0 && sValue.Length > 0)
                         {
                             sResult += ",";
@@ -1697,12 +1692,12 @@ public partial class frmMain : System.Windows.Forms.Form
 
                         // Flags - check for failures
 
-                        bFail = IsTestPending(n4);
+                        bFail = IsTestPending(nFailureStatus);
                         if (bFail)
                         {
                             // Failure found in s/base, show it
                             bFail = true;
-                            sValue = m_modDali.EmgFailureStatusText(n4, m_Mode, bFail, false);
+                            sValue = m_modDali.EmgFailureStatusText(nFailureStatus, m_Mode, bFail, false);
                             if (sResult.Length > 0 && sValue.Length > 0)
                             {
                                 sResult += ",";
@@ -1710,13 +1705,13 @@ public partial class frmMain : System.Windows.Forms.Form
                             sResult += sValue;
                         }
 
-                        bCompleted = IsTestComplete(n3);
+                        bCompleted = IsTestComplete(nEmgStatus);
                         if (bCompleted || m_JustPoll)
                         {
                             // Show s/base Failure if completed
 
-                            n4 = FilterFailureStatus(n4);
-                            sValue = m_modDali.EmgFailureStatusText(n4, m_Mode, bFail, bCompleted);
+                            nFailureStatus = FilterFailureStatus(nFailureStatus);
+                            sValue = m_modDali.EmgFailureStatusText(nFailureStatus, m_Mode, bFail, bCompleted);
                             if (sResult.Length > 0 && sValue.Length > 0)
                             {
                                 sResult += ",";
@@ -1727,7 +1722,7 @@ public partial class frmMain : System.Windows.Forms.Form
                             // PASS needs a completed test for the current mode and no failure bit
                             // for it. Anything else is ERROR, and the duration test result is
                             // appended to the text.
-                            if (IsTestFailed(n4) == false && bCompleted != false)
+                            if (IsTestFailed(nFailureStatus) == false && bCompleted != false)
                             {
                                 // Definitely good
                                 sCondition = "PASS";
@@ -1739,8 +1734,8 @@ public partial class frmMain : System.Windows.Forms.Form
                                 Thread.Sleep(100);
                                 // On error the duration test result is read and added to the
                                 // status text.
-                                bConnected = ExtendedQuery(Addr, 1, QUERY_DURATION_TEST_RESULT, out n2);
-                                sValue = m_modDali.ExtendedCmdValueText(1, QUERY_DURATION_TEST_RESULT, n2);
+                                bConnected = ExtendedQuery(Addr, 1, QUERY_DURATION_TEST_RESULT, out nDurationTime);
+                                sValue = m_modDali.ExtendedCmdValueText(1, QUERY_DURATION_TEST_RESULT, nDurationTime);
                                 if (sResult.Length > 0 && sValue.Length > 0)
                                 {
                                     sResult += ",";
@@ -1875,9 +1870,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void PrintResult(String sTitle, byte[] bytData)
         {
-            String strTemp = string.Empty;
-            strTemp = sTitle + ":" + bytData[0].ToString("X2") + ":" + bytData[1].ToString("X2") + ":" + bytData[2].ToString("X2");
-            Console.WriteLine(strTemp);
+            Console.WriteLine(sTitle + ":" + bytData[0].ToString("X2") + ":" + bytData[1].ToString("X2") + ":" + bytData[2].ToString("X2"));
         }
 
 
@@ -1886,32 +1879,26 @@ public partial class frmMain : System.Windows.Forms.Form
 
             Console.WriteLine("Start Emergency " + Addr.ToString());
             byte[] retArray;
-            byte bytCmd;
-            bytCmd = START_DURATION_TEST;
             m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
-            m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
+            m_NetDali.DaliSend(2, Addr, false, START_DURATION_TEST, out retArray);
         }
 
         private void ResetEmergencyDurationTest(byte Addr)
         {
             Console.WriteLine("Reset duration test " + Addr.ToString());
             byte[] retArray;
-            byte bytCmd;
 
-            bytCmd = RESET_DURATION_FLAG;
             m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
-            m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
+            m_NetDali.DaliSend(2, Addr, false, RESET_DURATION_FLAG, out retArray);
         }
 
         private void ResetEmergencyFunctionTest(byte Addr)
         {
             Console.WriteLine("Reset function test " + Addr.ToString());
             byte[] retArray;
-            byte bytCmd;
 
-            bytCmd = RESET_FUNCTION_FLAG;
             m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
-            m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
+            m_NetDali.DaliSend(2, Addr, false, RESET_FUNCTION_FLAG, out retArray);
         }
 
         private bool ExtendedQuery(byte bytAddress, byte bytDeviceType, byte bytCmd, out byte returnByte)
@@ -2015,26 +2002,26 @@ public partial class frmMain : System.Windows.Forms.Form
                 }
                 Thread.Sleep(1000);
 
-                byte n1;
+                byte nMode;
                 bool bConnected;
-                n1 = 0;
-                bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out n1);
+                nMode = 0;
+                bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out nMode);
                 // After 1 s the mode must show the running bit for this test type. If it does not,
                 // the start is sent once more and checked again. The ballast is marked in progress
                 // only when the bit is seen over a working link.
                 if (bConnected)
                 {
-                    if (((n1 & 32) == 0 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION) ||
-                        ((n1 & 16) == 0 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION))
+                    if (((nMode & 32) == 0 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION) ||
+                        ((nMode & 16) == 0 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION))
                     {
                         SendStartEmergency(Addr);
                         Thread.Sleep(1000);
-                        n1 = 0;
-                        bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out n1);
+                        nMode = 0;
+                        bConnected = ExtendedQuery(Addr, 1, QUERY_EMERGENCY_MODE, out nMode);
                     }
 
-                    if (((n1 & 32) == 32 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION) ||
-                        ((n1 & 16) == 16 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION))
+                    if (((nMode & 32) == 32 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_DURATION) ||
+                        ((nMode & 16) == 16 && m_Mode == DaliUtils.modDALI.EMTestType.TEST_FUNCTION))
                     {
                         if (bConnected)
                         {
@@ -2079,7 +2066,6 @@ public partial class frmMain : System.Windows.Forms.Form
             byte Loop = 0;
             byte Addr = 0;
             byte[] retArray;
-            byte bytCmd;
             ListViewItem item;
 
             // Each tick sends STOP_TEST to one more row, one row per 5 s tick. If the connection
@@ -2099,9 +2085,8 @@ public partial class frmMain : System.Windows.Forms.Form
                         return;
                     }
                 }
-                bytCmd = STOP_TEST;
                 m_NetDali.DaliSend(3, ENABLE_DEVICE_TYPE_1, false, 1, out retArray);
-                m_NetDali.DaliSend(2, Addr, false, bytCmd, out retArray);
+                m_NetDali.DaliSend(2, Addr, false, STOP_TEST, out retArray);
             }
             else
             {
@@ -2154,43 +2139,36 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void DALI_Identify()
         {
-            byte bytCmd = 0xF0;    // 240
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(0xF0);    // 240
         }
  
         private void DALI_StopTest()
         {
-            byte bytCmd = STOP_TEST;    // 229
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(STOP_TEST);    // 229
         }
 
         private void DALI_StartDuration()
         {
-            byte bytCmd = START_DURATION_TEST;    // 228
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(START_DURATION_TEST);    // 228
         }
 
         private void DALI_StartFunction()
         {
-            byte bytCmd = 0xE3;  // 227
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(0xE3);  // 227
         }
 
         private void DALI_Reset()
         {
-            byte bytCmd = 0xE0;    // 224
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(0xE0);    // 224
         }
-        private void DALI_RestFunctionFlag()
+        private void DALI_ResetFunctionFlag()
         {
-            byte bytCmd = RESET_FUNCTION_FLAG;    // 230
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(RESET_FUNCTION_FLAG);    // 230
         }
 
-        private void DALI_RestDurationFlag()
+        private void DALI_ResetDurationFlag()
         {
-            byte bytCmd = RESET_DURATION_FLAG;    // 231
-            SendExtendedCommand(bytCmd);
+            SendExtendedCommand(RESET_DURATION_FLAG);    // 231
         }
 
         private void mnuStopAll_Click(object sender, EventArgs e)
@@ -2228,7 +2206,7 @@ public partial class frmMain : System.Windows.Forms.Form
 
         // Templates
 
-        public void TempateOpen()
+        public void TemplateOpen()
         {
                 return;
         }
@@ -2442,7 +2420,7 @@ public partial class frmMain : System.Windows.Forms.Form
                     nTemplate = dlg.Template;
                     testDate = dlg.TestDate;
                     sNote = dlg.Note;
-                    m_Mode = (DaliUtils.modDALI.EMTestType)dlg.m_Type;
+                    m_Mode = dlg.m_Type;
                     m_FunctionDelay = dlg.Duration;
                     m_CloseAtEnd = dlg.CloseAtEnd;
                     // Written back to the settings only when it changed.
@@ -2820,9 +2798,9 @@ public partial class frmMain : System.Windows.Forms.Form
 
                 DaliController cCont;
                 // Now store each record
-                foreach (ListViewItem itemSQLServer in lvwDevices.Items)
+                foreach (ListViewItem item in lvwDevices.Items)
                 {
-                    cCont = (DaliController)itemSQLServer.Tag;
+                    cCont = (DaliController)item.Tag;
                     // Controller ID, level and site code go in unquoted, so those columns must
                     // hold numbers.
                     strData =
@@ -2831,18 +2809,18 @@ public partial class frmMain : System.Windows.Forms.Form
                         nID.ToString() + "," +
                         "'" + SqlText(cCont.Database) + "'," +
                         "'" + SqlText(cCont.IPAddress) + "'," +
-                        itemSQLServer.SubItems[1].Text + "," +
-                        "'" + SqlText(itemSQLServer.SubItems[4].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[5].Text) + "'," + 
-                        "'" + SqlText(itemSQLServer.SubItems[6].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[7].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[8].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[COL_STATUS].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[9].Text) + "'," +
-                        "'" + SqlText(itemSQLServer.SubItems[COL_CONDITION].Text) + "'," +
-                        itemSQLServer.SubItems[3].Text+"," +
-                        itemSQLServer.SubItems[0].Text + "," +
-                        "'" + SqlText(itemSQLServer.SubItems[2].Text) + "'" +
+                        item.SubItems[COL_CONTROLLERID].Text + "," +
+                        "'" + SqlText(item.SubItems[COL_DALI].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_DEVICECODE].Text) + "'," + 
+                        "'" + SqlText(item.SubItems[COL_DEVICETYPE].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_LUMINAIRE].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_LOCATION].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_STATUS].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_DATE].Text) + "'," +
+                        "'" + SqlText(item.SubItems[COL_CONDITION].Text) + "'," +
+                        item.SubItems[COL_LEVEL].Text+"," +
+                        item.SubItems[COL_SITECODE].Text + "," +
+                        "'" + SqlText(item.SubItems[COL_DB].Text) + "'" +
                         ")";
                     DB.ExecuteSql(strData);
                 }
@@ -2872,9 +2850,9 @@ public partial class frmMain : System.Windows.Forms.Form
             // Default Report
             dlgReport dlg = new dlgReport();
 
-            dlgListTests dlgTest = new dlgListTests();
-            dlgTest.m_ListOnly = true;
-            dlgTest.Prime(m_StoreDB,this);
+            dlgListTests dlgTests = new dlgListTests();
+            dlgTests.m_ListOnly = true;
+            dlgTests.Prime(m_StoreDB,this);
             dlg.Prime(MonReportType.REPORT_ALL_ERRORS,ID);
             dlg.ShowDialog();
  
@@ -2884,15 +2862,15 @@ public partial class frmMain : System.Windows.Forms.Form
         {
             if (lvwDevices.SelectedItems.Count < 1)
             {
-                mnu.Enabled = false;
+                mnuControl.Enabled = false;
                 return;
             }
-            mnu.Enabled = true;
+            mnuControl.Enabled = true;
         }
 
         private void lvwDevices_Click(object sender, EventArgs e)
         {
-            mnu.Enabled = true;
+            mnuControl.Enabled = true;
         }
 
         private void mnuImport_Click(object sender, EventArgs e)
@@ -2927,7 +2905,7 @@ public partial class frmMain : System.Windows.Forms.Form
                     }
                     // The file names no controller: the row takes its panel's, as LoadSheet does.
                     int nPanel;
-                    int.TryParse(item.SubItems[1].Text, out nPanel);
+                    int.TryParse(item.SubItems[COL_CONTROLLERID].Text, out nPanel);
                     item.Tag = m_DaliHome.GetController(nPanel);
                 }
                 objReader.Close();
@@ -3040,7 +3018,7 @@ public partial class frmMain : System.Windows.Forms.Form
                 {
                     // A right-click shows the database and address of the row's controller, found
                     // by the ControllerID column.
-                    int nPanel = int.Parse(listItem.SubItems[1].Text);
+                    int nPanel = int.Parse(listItem.SubItems[COL_CONTROLLERID].Text);
                     DaliController cCon = m_DaliHome.GetController(nPanel);
                     if (cCon != null)
                     {
@@ -3108,9 +3086,9 @@ public partial class frmMain : System.Windows.Forms.Form
 
         private void mnuTests_Click(object sender, EventArgs e)
         {
-            dlgListTests dlgTest = new dlgListTests();
-            dlgTest.Prime(m_StoreDB, this);
-            dlgTest.ShowDialog();        
+            dlgListTests dlgTests = new dlgListTests();
+            dlgTests.Prime(m_StoreDB, this);
+            dlgTests.ShowDialog();        
         }
 
         private void mnuJustPoll_Click(object sender, EventArgs e)
@@ -3354,7 +3332,7 @@ public partial class frmMain : System.Windows.Forms.Form
             }
         }
 
-        private void mnuClearHighlights_DropDownOpening(object sender, EventArgs e)
+        private void mnuFile_DropDownOpening(object sender, EventArgs e)
         {
             if (m_Dongle.m_DongleNetwork > 0)
             {
